@@ -272,4 +272,28 @@ Module ModulePublic
         Return s
     End Function
 
+    Public Enum ChemAD60
+        chem_licol = 1
+        chem_liplo = 2
+        chem_life = 3
+        chem_nimh = 4
+        chem_nicd = 5
+        chem_pb = 6
+        chem_nizn = 7
+        chem_alkaline = 8
+    End Enum
+
+    Public Enum CTyp_Messart
+        Konstant_Entladung = 0
+        Programm_Entladung = 1
+    End Enum
+
+    Public Enum enumMessArt
+        OHNE_MESSUNG = CTyp_Messart.Konstant_Entladung
+    End Enum
+
+    Public Enum CTyp_StufeEntlLadung
+        Entladen = 1
+    End Enum
+
 End Module

@@ -12,7 +12,6 @@ Partial Public Class frmMain
     Public Delegate Sub SetSeriesPoints1(ByVal bol As Boolean, ByVal istSek As Int64)
     Public Delegate Sub SetTextCallback(ByVal text As String)
 
-    Private Declare Function WNetGetConnection Lib "mpr.dll" Alias "WNetGetConnectionA" (ByVal lpszLocalName As String, ByVal lpszRemoteName As String, ByRef cbRemoteName As Integer) As Integer
     ''' <summary>
     ''' Builds one "Mess" record. The ID attribute comes from ElementsCount. Only AVGC, AVGU and
     ''' Energy go through FormatNumber, which rounds them to one decimal. These three must be
@@ -105,10 +104,6 @@ Partial Public Class frmMain
         Return True
 
     End Function
-
-    <DllImport("shell32.dll")> _
-    Public Shared Sub SHChangeNotify(ByVal wEventId As Integer, ByVal uFlags As Integer, ByVal dwItem1 As Integer, ByVal dwItem2 As Integer)
-    End Sub
 
     Private Sub Register_Anwendung()
         Dim regKey As Microsoft.Win32.RegistryKey = Nothing

@@ -511,8 +511,8 @@ Partial Class frmMain
         Me.TestBar_Ah.Maximum = 100
         Me.TestBar_Ah.Minimum = 0
         Me.TestBar_Ah.Name = "TestBar_Ah"
-        Me.TestBar_Ah.ProgressArt = TelsaTro.TestBar.Importance._2
-        Me.TestBar_Ah.ProgressBalkenbreite = TelsaTro.TestBar.BalkenGröße._4
+        Me.TestBar_Ah.ProgressArt = TelsaTro.TestBar.Importance.HalfCircle
+        Me.TestBar_Ah.ProgressBalkenbreite = TelsaTro.TestBar.BalkenGröße.big
         Me.TestBar_Ah.showProzente = True
         Me.TestBar_Ah.Value = 70
         Me.TestBar_Ah.ValueColor = System.Drawing.Color.Black
@@ -525,8 +525,8 @@ Partial Class frmMain
         Me.TestBar_Wh.Maximum = 100
         Me.TestBar_Wh.Minimum = 0
         Me.TestBar_Wh.Name = "TestBar_Wh"
-        Me.TestBar_Wh.ProgressArt = TelsaTro.TestBar.Importance._2
-        Me.TestBar_Wh.ProgressBalkenbreite = TelsaTro.TestBar.BalkenGröße._4
+        Me.TestBar_Wh.ProgressArt = TelsaTro.TestBar.Importance.HalfCircle
+        Me.TestBar_Wh.ProgressBalkenbreite = TelsaTro.TestBar.BalkenGröße.big
         Me.TestBar_Wh.showProzente = True
         Me.TestBar_Wh.Value = 70
         Me.TestBar_Wh.ValueColor = System.Drawing.Color.Black
@@ -545,8 +545,8 @@ Partial Class frmMain
         Me.TestBar_Sec.Maximum = 100
         Me.TestBar_Sec.Minimum = 0
         Me.TestBar_Sec.Name = "TestBar_Sec"
-        Me.TestBar_Sec.ProgressArt = TelsaTro.TestBar.Importance._2
-        Me.TestBar_Sec.ProgressBalkenbreite = TelsaTro.TestBar.BalkenGröße._4
+        Me.TestBar_Sec.ProgressArt = TelsaTro.TestBar.Importance.HalfCircle
+        Me.TestBar_Sec.ProgressBalkenbreite = TelsaTro.TestBar.BalkenGröße.big
         Me.TestBar_Sec.showProzente = True
         Me.TestBar_Sec.Value = 70
         Me.TestBar_Sec.ValueColor = System.Drawing.Color.Black

@@ -56,7 +56,7 @@ Partial Public Class frmMain
     Friend WithEvents PageSetupDialog1 As PageSetupDialog
     Friend WithEvents ContextMenuStrip2 As ContextMenuStrip
     Friend WithEvents ExportToCSVToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents TimerRampe As Timer
+    Friend WithEvents TimerRampe As System.Windows.Forms.Timer
     Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
     Friend WithEvents ChartTypeToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents FastlineToolStripMenuItem As ToolStripMenuItem
@@ -66,7 +66,7 @@ Partial Public Class frmMain
     Friend WithEvents lblDebug As Label
     Friend WithEvents lblAkkuTemp As Label
     Friend WithEvents ExportToCSVOpenFormatToolStripMenuItem As ToolStripMenuItem
-    Friend WithEvents TimerEOF As Timer
+    Friend WithEvents TimerEOF As System.Windows.Forms.Timer
 
     Private errSB As New System.Text.StringBuilder
     ''' <summary>
