@@ -56,6 +56,7 @@ Partial Public Class frmMain
         SetColorSchema()
 
         GetFormSize(Me)
+        PerformLayout() ' Mono lays out nothing when the designer's Maximized is set back to Normal here
 
         ' CShort overflows above 32767; the error is swallowed and MaxChartPoints keeps its
         ' previous value. Default is 600.
