@@ -409,7 +409,8 @@ Partial Public Class frmMain
         End Using
     End Sub
     Private Sub Save2CSV(Datei As String)
-        Dim arrData As String() = clsDat.Mess_Series.Split("#")
+        ' As in Save_Messung, the readings of a run in myAL come before a loaded series.
+        Dim arrData As String() = If(myAL.Count > 0, TryCast(myAL.ToArray(GetType(String)), String()), clsDat.Mess_Series.Split("#"))
         Dim sb As StringBuilder = New StringBuilder()
         ' The header is written once, and rows follow exactly as stored, split only at '#'.
         sb.AppendLine("Current;Voltage;Time;Capacity;Wh;AVG-Voltage;Temp;Ri;Date")
