@@ -361,6 +361,8 @@ Partial Public Class frmMain
                 Me.lblPrint.Enabled = True
                 Me.lblPrint.Visible = True
                 Me.lblCompare.Visible = True
+                Me.lblChangeChart.Visible = True
+                Me.lblChartSeries.Visible = True
                 Me.lblChangeCurrent.Visible = False
                 Me.lblStartStop.Visible = False
                 Me.lblViewStepProgress.Visible = False

@@ -454,7 +454,7 @@ Partial Public Class frmMain
     Private Sub Save2CSVopenFormat(Datei As String)
 
         ' openEnergy data format
-        Dim arrData As String() = clsDat.Mess_Series.Split(vbCr)
+        Dim arrData As String() = clsDat.Mess_Series.Split(New String() {Environment.NewLine}, StringSplitOptions.None)
 
         Dim sb As StringBuilder = New StringBuilder()
         sb.AppendLine("ID;Date;DateUtc;Input Voltage;Voltage;Current;Capacity;Power;Cell 1;Cell 2;Cell 3;Cell 4;Cell 5;Cell 6;Cell 7;Cell 8;Cell 9;Cell 10;Int. Temperature;Ext. Temperature;Break;BreakName;BreakDetails;InFolder;RowDetails;SensorReconfig")

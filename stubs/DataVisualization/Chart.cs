@@ -156,6 +156,8 @@ namespace System.Windows.Forms.DataVisualization.Charting
                     var pts = s.Points.Select((p, i) => new PointF(
                         plot.Left + (count == 1 ? 0 : (float)plot.Width * i / (count - 1)),
                         plot.Bottom - (float)((p.YValues[0] - min) / (max - min) * plot.Height))).ToArray();
+                    if (s.ChartType == SeriesChartType.StepLine)
+                        pts = pts.SelectMany((p, i) => i == 0 ? new[] { p } : new[] { new PointF(p.X, pts[i - 1].Y), p }).ToArray();
                     var color = s.Color.IsEmpty ? Palette[Series.IndexOf(s) % Palette.Length] : s.Color;
                     using (var pen = new Pen(color, Math.Max(1, s.BorderWidth)))
                     {
