@@ -29,6 +29,7 @@ Public Class frmChartSeries
     End Sub
 
     Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox6.CheckedChanged
+        frM.Series2.Enabled = CheckBox6.CheckState
 
     End Sub
 

@@ -171,7 +171,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
         void DrawPie(Graphics g, Series s, Rectangle r, Color hole)
         {
             double sum = s.Points.Sum(p => Math.Max(0, p.YValues[0]));
-            int d = Math.Min(r.Width, r.Height) - 10;
+            int d = Math.Min(r.Width, r.Height) * 9 / 10;
             if (d < 10) return;
             var circle = new Rectangle(r.Left + (r.Width - d) / 2, r.Top + (r.Height - d) / 2, d, d);
             if (sum <= 0) return;
@@ -179,7 +179,13 @@ namespace System.Windows.Forms.DataVisualization.Charting
             for (int i = 0; i < s.Points.Count; i++)
             {
                 float sweep = (float)(Math.Max(0, s.Points[i].YValues[0]) / sum * 360);
-                using (var b = new SolidBrush(PointColor(s, i))) g.FillPie(b, circle, start, sweep);
+                var slice = circle;
+                if (string.Equals(s.Points[i]["Exploded"], "true", StringComparison.OrdinalIgnoreCase))
+                {
+                    double mid = (start + sweep / 2) * Math.PI / 180;
+                    slice.Offset((int)(Math.Cos(mid) * d / 20), (int)(Math.Sin(mid) * d / 20));
+                }
+                using (var b = new SolidBrush(PointColor(s, i))) g.FillPie(b, slice, start, sweep);
                 start += sweep;
             }
             if (s.ChartType == SeriesChartType.Doughnut)
