@@ -76,11 +76,9 @@ Partial Public Class frmMain
             Dim strBezeichner As String
             Dim arr As Array
             Dim strLine As String = System.Environment.CommandLine
-            ' The command line holds the quoted program path, then a space and the file. Splitting
-            ' on quote+space and taking the second piece, then stripping quotes, turns "app.exe"
-            ' "data.xml" into data.xml.
-            arr = Split(strLine, Chr(34) + " ", -1)
-            strBezeichner = CStr(arr(1))
+            ' The file is the first argument; Mono's command line does not quote the program path,
+            ' so splitting it on quote+space finds no file.
+            strBezeichner = My.Application.CommandLineArgs(0)
 
             strBezeichner = Replace(strBezeichner, Chr(34), "")
             ' The wait cursor is shown while the file loads and restored afterwards.
