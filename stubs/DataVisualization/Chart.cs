@@ -257,9 +257,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
         static Pen MakePen(Color color, int width, ChartDashStyle style)
         {
             var pen = new Pen(color, Math.Max(1, width));
-            if (style == ChartDashStyle.Dash) pen.DashStyle = DashStyle.Dash;
-            else if (style == ChartDashStyle.DashDot) pen.DashStyle = DashStyle.DashDot;
-            else if (style == ChartDashStyle.DashDotDot) pen.DashStyle = DashStyle.DashDotDot;
+            if (style == ChartDashStyle.DashDot) pen.DashStyle = DashStyle.DashDot;
             else if (style == ChartDashStyle.Dot) pen.DashStyle = DashStyle.Dot;
             return pen;
         }

@@ -9,12 +9,12 @@ using System.Linq;
 
 namespace System.Windows.Forms.DataVisualization.Charting
 {
-    public enum SeriesChartType { Point, FastPoint, Bubble, Line, Spline, StepLine, FastLine, Bar, StackedBar, Column, StackedColumn, Area, Pie, Doughnut }
-    public enum ChartDashStyle { NotSet, Dash, DashDot, DashDotDot, Dot, Solid }
+    public enum SeriesChartType { Line, Spline, StepLine, FastLine, StackedColumn, Pie, Doughnut }
+    public enum ChartDashStyle { NotSet, DashDot, Dot, Solid }
     public enum AxisType { Primary, Secondary }
     public enum Docking { Top, Right, Bottom, Left }
-    public enum ChartValueType { Auto, Double, Single, Int32, Int64, UInt32, UInt64, String, DateTime, Date, Time, DateTimeOffset }
-    [Flags] public enum AreaAlignmentStyles { None = 0, Position = 1, PlotPosition = 2, AxesView = 4, Cursor = 8, All = 15 }
+    public enum ChartValueType { Auto, Double, String }
+    public enum AreaAlignmentStyles { None, PlotPosition }
 
     /// <summary>An element kept in a chart; a change asks the chart to paint again.</summary>
     public abstract class ChartElement
@@ -47,8 +47,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
             Add(e);
             return e;
         }
-
-        public T FindByName(string name) { return this.FirstOrDefault(x => x.Name == name); }
 
         protected override void InsertItem(int index, T item)
         {
@@ -93,7 +91,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
     {
         internal Series Series;
         Color color = Color.Empty;
-        public DataPoint() { YValues = new double[] { 0 }; }
         public DataPoint(double xValue, double yValue) { XValue = xValue; YValues = new[] { yValue }; }
 
         public double XValue { get; set; }
@@ -144,7 +141,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
         bool enabled = true;
 
         public Series() { Points = new DataPointCollection(this); }
-        public Series(string name) : this() { Name = name; }
 
         public DataPointCollection Points { get; }
         public SeriesChartType ChartType { get { return chartType; } set { chartType = value; Changed(); } }
@@ -226,9 +222,6 @@ namespace System.Windows.Forms.DataVisualization.Charting
 
     public class ChartArea : ChartElement
     {
-        public ChartArea() { }
-        public ChartArea(string name) { Name = name; }
-
         public Color BackColor { get; set; } = Color.Empty;
         public Color BackSecondaryColor { get; set; }
         public Color BorderColor { get; set; }
