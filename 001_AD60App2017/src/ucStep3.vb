@@ -529,7 +529,7 @@ Public Class ucStep3
             DataGridView1.DataSource = bs
             ' Totals are computed before the first row is removed, so they include that row.
             Call Berechne_GesamtWerte()
-            DataGridView1.Rows.RemoveAt(0)
+            If Not chkStandard.Checked Then bs.RemoveAt(0)
 
 
         End If
@@ -619,9 +619,10 @@ Public Class ucStep3
 
         ' i counts rows alongside the For Each so that Rows(i) is the current row.
         Dim i As Short = 0
+        gTable = ds2.Tables(0)
 
         For Each row As DataGridViewRow In DataGridView1.Rows
-            If Not row.IsNewRow And row.Selected Then
+            If Not row.IsNewRow And i = DataGridView1.CurrentCellAddress.Y Then
 
                 Dim tmp1 As String = "" & DataGridView1.Rows(i).Cells(1).Value
                 Dim tmp2 As String = "" & DataGridView1.Rows(i).Cells(2).Value
@@ -649,7 +650,7 @@ Public Class ucStep3
         On Error Resume Next
 
         ' Stage numbers and totals are not recomputed after the removal.
-        DataGridView1.Rows.Remove(Me.DataGridView1.CurrentRow)
+        DataGridView1.CurrentRow.DataBoundItem.Delete()
 
     End Sub
 
