@@ -21,7 +21,7 @@ Public Class frmCompare
             item.SubItems.Add(Sekunden)
             item.SubItems.Add(FormatNumber(avgC, 1) & "A")
             item.SubItems.Add(FormatNumber(avgU, 1) & "V")
-            ' Holds the chart series index that the Delete key removes.
+            ' Holds the chart series index at the time the curve was added.
             item.Tag = myChartSerie
             .EndUpdate()
         End With
@@ -73,7 +73,7 @@ Public Class frmCompare
                         MsgBox("You cannot remove the first measurement!", MsgBoxStyle.Information)
                         Exit Sub
                     ElseIf MsgBox("Are you sure you want to delete " & SelecteItem.SubItems(1).Text, vbYesNo, "Confirm Delete") = MsgBoxResult.Yes Then
-                        f.Chart1.Series.RemoveAt(SelecteItem.Tag)
+                        f.Chart1.Series.Remove(f.Chart1.Series(SelecteItem.SubItems(0).Text))
                         ListView1.Items.Remove(SelecteItem)
                     End If
                 Next
