@@ -75,7 +75,10 @@ Partial Public Class frmMain
 
         If My.Application.CommandLineArgs.Count > 0 Then ' Datei als Parameter
             Dim strBezeichner As String
-            ' The first argument is the file; the raw command line need not quote the program path.
+            Dim arr As Array
+            Dim strLine As String = System.Environment.CommandLine
+            ' The file is the first argument; Mono's command line does not quote the program path,
+            ' so splitting it on quote+space finds no file.
             strBezeichner = My.Application.CommandLineArgs(0)
 
             strBezeichner = Replace(strBezeichner, Chr(34), "")
