@@ -215,7 +215,9 @@ Partial Class ucStep3b
         Me.Controls.Add(Me.btnNext)
         Me.Name = "ucStep3b"
         Me.TableLayoutPanel1.ResumeLayout(False)
+        Me.TableLayoutPanel1.PerformLayout()
         Me.TableLayoutPanel2.ResumeLayout(False)
+        Me.TableLayoutPanel2.PerformLayout()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
