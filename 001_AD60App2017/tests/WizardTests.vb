@@ -1,0 +1,146 @@
+' The new-measurement wizard (frmNew and its steps), walked through frmNew.Load_Step1..4 as the
+' main window's New does. The main window itself is not built (its chart needs the chart
+' library); the wizard only reads and writes its clsDat.
+Public Class WizardTests
+
+    Private Function NewWizard() As frmNew
+        ' Settings the steps read (constant current, no required fields), as a first start has them,
+        ' under the app's name (Mono names the settings after the calling assembly here).
+        Dim app As String = Reflection.CustomAttributeExtensions.GetCustomAttribute(Of Reflection.AssemblyProductAttribute)(GetType(frmNew).Assembly).Product
+        SaveSetting(app, "SETUP", "CustomSteps", "0")
+        SaveSetting(app, "SETUP", "Pflichtfelder", "False")
+        Dim m As frmMain = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmMain)), frmMain)
+        GC.SuppressFinalize(m)
+        m.clsDat = New ClassData With {.Dev_MaxVolt = 60, .Dev_MaxCurrent = 10, .Dev_MaxWatt = 100,
+                                       .Dev_SerialNo = "T-" & Guid.NewGuid.ToString, .ID_GUID = Guid.NewGuid.ToString}
+        Dim f As New frmNew With {.frmM = m}
+        f.Show()
+        Return f
+    End Function
+
+    Private Sub Raise(c As Control, onEvent As String)
+        GetType(Control).GetMethod(onEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Step 2 with Li-Ion (3.6 V a cell), 4 cells (14.4 V), capacity entered in mAh.
+    Private Function AtBattery(f As frmNew, mAh As String) As ucStep2
+        f.Load_Step1()
+        f.Load_Step2(True)
+        f.ucS2.cboAkkusystem.SelectedIndex = 1
+        f.ucS2.cboVoltage.SelectedIndex = 4
+        f.ucS2.rdb_mAh.Checked = True
+        f.ucS2.txtNennC.Text = mAh
+        Return f.ucS2
+    End Function
+
+    <Fact>
+    Public Sub EachStep_IsCreatedAndLoaded()
+        Dim f As frmNew = NewWizard()
+        f.Load_Step1()
+        Assert.Same(f.ucS1, f.Panel1.Controls(0))
+        f.Load_Step2()
+        Assert.Same(f.ucS2, f.Panel1.Controls(0))
+        f.Load_Step3()
+        Assert.Same(f.ucS3, f.Panel1.Controls(0))
+        f.Load_Step3b()
+        Assert.Same(f.ucS3b, f.Panel1.Controls(0))
+        ' The nested table is laid out: the article box sits right of the item number box.
+        Assert.True(f.ucS3b.txtAkku.Left > f.ucS3b.txtAkkuNo.Right)
+        f.Load_Step4()
+        Assert.Same(f.ucS4, f.Panel1.Controls(0))
+        Assert.Equal("0 mAh", f.ucS4.lblNennC.Text)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Battery_MahAndWhFollowEachOther_NextAbove100mAh()
+        Dim f As frmNew = NewWizard()
+        Dim s As ucStep2 = AtBattery(f, "2600")
+        Assert.Equal(FormatNumber(37.44, 2), s.txtNennWh.Text)
+        Assert.True(s.btnNext.Enabled)
+        s.txtNennC.Text = "100"
+        Assert.False(s.btnNext.Enabled)
+
+        s.rdb_Wh.Checked = True
+        s.txtNennWh.Text = "36"
+        Assert.Equal("2500", s.txtNennC.Text)
+        Assert.True(s.btnNext.Enabled)
+
+        s.btnNext.PerformClick()
+        Assert.Equal(2500, f.frmM.clsDat.Bat_NennC)
+        Assert.Equal(4S, f.frmM.clsDat.Cell_Seriell)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Favourite_SavedFromStep4_AppliedInSteps2To3b()
+        Dim favFile As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmNew).Assembly.Location), "myAD60Fav.xml")
+        IO.File.Delete(favFile)
+        Dim f As frmNew = NewWizard()
+        AtBattery(f, "3000").btnNext.PerformClick()
+        f.ucS3.rdb_Custom.Checked = True
+        f.ucS3.txtAmpere.Text = "2.5"
+        f.ucS3.btnNext.PerformClick()
+        f.ucS3b.txtAkku.Text = "Pack A"
+        f.ucS3b.btnNext.PerformClick()
+        Dim sv As New frmSaveAsFavorit With {.clsDat = f.frmM.clsDat, .frmN = f}
+        ' The dialog writes beside the start program; under the test host that is not the app's folder.
+        GetType(frmSaveAsFavorit).GetField("FilePfad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(sv, favFile)
+        sv.Show()
+        sv.txtFavName.Text = "fav one"
+        sv.btnSave.PerformClick()
+        Assert.True(IO.File.Exists(favFile))
+        f.Dispose()
+
+        ' A new wizard: the favourite is listed, chosen, and Next applies it.
+        f = NewWizard()
+        Dim s As ucStep2 = AtBattery(f, "")
+        Raise(s.lblShowFavorits, "OnClick")
+        Assert.Equal("fav one", s.ListView1.Items(0).Text)
+        s.ListView1.Items(0).Focused = True
+        s.ListView1.Items(0).Selected = True
+        Raise(s.ListView1, "OnDoubleClick")
+        Assert.True(s.TableLayoutPanel1.Visible)
+        s.btnNext.PerformClick()
+        Assert.Equal(3000, f.frmM.clsDat.Bat_NennC)
+        Assert.Equal(FormatNumber(14.4, 1), s.cboVoltage.Text)
+        Assert.True(f.ucS3.rdb_Custom.Checked)
+        Assert.Equal(2.5, CDbl(f.ucS3.txtAmpere.Text))
+        f.ucS3.btnNext.PerformClick()
+        Assert.Equal("Pack A", f.ucS3b.txtAkku.Text)
+        f.Dispose()
+        IO.File.Delete(favFile)
+    End Sub
+
+    <Fact>
+    Public Sub DischargeCurrent_PresetsCapAndCustomLimit()
+        Dim f As frmNew = NewWizard()
+        With f.frmM.clsDat
+            .Cell_Seriell = 4 : .Cell_ChargeU = 4.2 : .Cell_CutOfU = 2.5 : .Bat_NennC = 2600
+        End With
+        f.Load_Step3()
+        ' 100 W / 16.8 V gives 6 A; 0.5C is 1.3 A and is chosen.
+        Assert.Equal("6A", f.ucS3.lblMaxA.Text)
+        Assert.True(f.ucS3.rdb_05C.Checked)
+        Assert.Equal(1.3, CDbl(f.ucS3.txtAmpere.Text))
+        Assert.Equal("120 Min.", f.ucS3.lblVal_DischargeTimeKonstant.Text)
+        f.ucS3.rdb_Custom.Checked = True
+        f.ucS3.txtAmpere.Text = "8"
+        Assert.Equal(6.0, CDbl(f.ucS3.txtAmpere.Text))
+        f.ucS3.btnNext.PerformClick()
+        Assert.Equal(6.0, f.frmM.clsDat.Discharge_Current)
+        Assert.Equal(10.0, f.frmM.clsDat.Discharge_CutOfU)
+        f.Dispose()
+
+        ' 0.5C above the limit: only a custom current, set to the limit.
+        f = NewWizard()
+        With f.frmM.clsDat
+            .Cell_Seriell = 4 : .Cell_ChargeU = 4.2 : .Cell_CutOfU = 2.5 : .Bat_NennC = 20000
+        End With
+        f.Load_Step3()
+        Assert.False(f.ucS3.rdb_05C.Enabled)
+        Assert.True(f.ucS3.rdb_Custom.Checked)
+        Assert.Equal("6", f.ucS3.txtAmpere.Text)
+        f.Dispose()
+    End Sub
+End Class
