@@ -793,18 +793,11 @@ Public Class ucStep3
             For Zeile = 0 To nodeList.Count - 1
                 ' Suche Favorit GUID 
                 If nodeList(Zeile).ChildNodes.Item(0).InnerText.Trim = FavGUID Then
-                    ' Laden Konstantstrom in txtAmpere
-                    Dim dbl_Ampere As Double = nodeList(Zeile).Attributes.Item(3).Value
-                    txtAmpere.Text = dbl_Ampere
                     ' Laden Cutofvoltage
                     Dim dbl_CutOff As Double = nodeList(Zeile).Attributes.Item(4).Value
                     txtAbschaltU1.Text = dbl_CutOff
                     ' Laden Ampere Button
                     Dim AmpereSelection As String = nodeList(Zeile).ChildNodes.Item(10).InnerText.Trim
-                    ' Checking a radio button runs its CheckedChanged handler, which sets
-                    ' txtAmpere from that button's Tag and can replace the current loaded just
-                    ' above. No event fires if the button was already checked, and then the loaded
-                    ' value stays.
                     Select Case AmpereSelection
                         Case "custom"
                             rdb_Custom.Checked = True
@@ -819,6 +812,9 @@ Public Class ucStep3
                         Case Else
                             rdb_Custom.Checked = True
                     End Select
+                    ' Laden Konstantstrom in txtAmpere
+                    Dim dbl_Ampere As Double = nodeList(Zeile).Attributes.Item(3).Value
+                    txtAmpere.Text = dbl_Ampere
                     ' Laden  Pre_Charge CheckBox
                     If nodeList(Zeile).ChildNodes.Item(11).InnerText.Trim = "1" Then
                         chkPre_Charge.Checked = True
