@@ -128,7 +128,7 @@ Partial Public Class frmMain
 
         ' One temp file per port and serial number, in the current directory. An older file of
         ' that name is deleted first.
-        Dim file As String = "Temp_" + clsDat.Dev_ComPort + "-" + clsDat.Dev_SerialNo + ".txt"
+        Dim file As String = "Temp_" + IO.Path.GetFileName(clsDat.Dev_ComPort) + "-" + clsDat.Dev_SerialNo + ".txt"
 
         If IO.File.Exists(file) Then Kill(file)
 
