@@ -156,6 +156,8 @@ namespace System.Windows.Forms.DataVisualization.Charting
                     var pts = s.Points.Select((p, i) => new PointF(
                         plot.Left + (count == 1 ? 0 : (float)plot.Width * i / (count - 1)),
                         plot.Bottom - (float)((p.YValues[0] - min) / (max - min) * plot.Height))).ToArray();
+                    if (s.ChartType == SeriesChartType.StepLine)
+                        pts = pts.SelectMany((p, i) => i == 0 ? new[] { p } : new[] { new PointF(p.X, pts[i - 1].Y), p }).ToArray();
                     var color = s.Color.IsEmpty ? Palette[Series.IndexOf(s) % Palette.Length] : s.Color;
                     using (var pen = new Pen(color, Math.Max(1, s.BorderWidth)))
                     {
@@ -169,7 +171,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
         void DrawPie(Graphics g, Series s, Rectangle r, Color hole)
         {
             double sum = s.Points.Sum(p => Math.Max(0, p.YValues[0]));
-            int d = Math.Min(r.Width, r.Height) - 10;
+            int d = Math.Min(r.Width, r.Height) * 9 / 10;
             if (d < 10) return;
             var circle = new Rectangle(r.Left + (r.Width - d) / 2, r.Top + (r.Height - d) / 2, d, d);
             if (sum <= 0) return;
@@ -177,7 +179,13 @@ namespace System.Windows.Forms.DataVisualization.Charting
             for (int i = 0; i < s.Points.Count; i++)
             {
                 float sweep = (float)(Math.Max(0, s.Points[i].YValues[0]) / sum * 360);
-                using (var b = new SolidBrush(PointColor(s, i))) g.FillPie(b, circle, start, sweep);
+                var slice = circle;
+                if (string.Equals(s.Points[i]["Exploded"], "true", StringComparison.OrdinalIgnoreCase))
+                {
+                    double mid = (start + sweep / 2) * Math.PI / 180;
+                    slice.Offset((int)(Math.Cos(mid) * d / 20), (int)(Math.Sin(mid) * d / 20));
+                }
+                using (var b = new SolidBrush(PointColor(s, i))) g.FillPie(b, slice, start, sweep);
                 start += sweep;
             }
             if (s.ChartType == SeriesChartType.Doughnut)
@@ -249,9 +257,7 @@ namespace System.Windows.Forms.DataVisualization.Charting
         static Pen MakePen(Color color, int width, ChartDashStyle style)
         {
             var pen = new Pen(color, Math.Max(1, width));
-            if (style == ChartDashStyle.Dash) pen.DashStyle = DashStyle.Dash;
-            else if (style == ChartDashStyle.DashDot) pen.DashStyle = DashStyle.DashDot;
-            else if (style == ChartDashStyle.DashDotDot) pen.DashStyle = DashStyle.DashDotDot;
+            if (style == ChartDashStyle.DashDot) pen.DashStyle = DashStyle.DashDot;
             else if (style == ChartDashStyle.Dot) pen.DashStyle = DashStyle.Dot;
             return pen;
         }
