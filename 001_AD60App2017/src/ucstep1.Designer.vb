@@ -54,7 +54,7 @@ Partial Class ucStep1
         '
         resources.ApplyResources(Me.TableLayoutPanel1, "TableLayoutPanel1")
         Me.TableLayoutPanel1.Controls.Add(Me.Label5, 0, 6)
-        Me.TableLayoutPanel1.Controls.Add(Me.lblBattVoltage, 0, 6)
+        Me.TableLayoutPanel1.Controls.Add(Me.lblBattVoltage, 1, 6)
         Me.TableLayoutPanel1.Controls.Add(Me.Label1, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.cboCOM, 1, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.lblOk, 2, 0)

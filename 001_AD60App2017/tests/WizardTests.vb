@@ -1,6 +1,5 @@
 ' The new-measurement wizard (frmNew and its steps), walked through frmNew.Load_Step1..4 as the
-' main window's New does. The main window itself is not built (its chart needs the chart
-' library); the wizard only reads and writes its clsDat.
+' main window's New does; the wizard reads and writes the main window's clsDat.
 Public Class WizardTests
 
     Private Function NewWizard() As frmNew
@@ -9,12 +8,14 @@ Public Class WizardTests
         Dim app As String = Reflection.CustomAttributeExtensions.GetCustomAttribute(Of Reflection.AssemblyProductAttribute)(GetType(frmNew).Assembly).Product
         SaveSetting(app, "SETUP", "CustomSteps", "0")
         SaveSetting(app, "SETUP", "Pflichtfelder", "False")
-        Dim m As frmMain = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmMain)), frmMain)
-        GC.SuppressFinalize(m)
-        m.clsDat = New ClassData With {.Dev_MaxVolt = 60, .Dev_MaxCurrent = 10, .Dev_MaxWatt = 100,
-                                       .Dev_SerialNo = "T-" & Guid.NewGuid.ToString, .ID_GUID = Guid.NewGuid.ToString}
+        Dim m As New frmMain With {.clsDat = New ClassData With {.ID_GUID = Guid.NewGuid.ToString}}
         Dim f As New frmNew With {.frmM = m}
+        f.Load_Step1()
         f.Show()
+        ' What step 1's device test reads (step 1 clears it when it lists the ports).
+        With m.clsDat
+            .Dev_MaxVolt = 60 : .Dev_MaxCurrent = 10 : .Dev_MaxWatt = 100 : .Dev_SerialNo = "T-" & Guid.NewGuid.ToString
+        End With
         Return f
     End Function
 
@@ -24,7 +25,6 @@ Public Class WizardTests
 
     ' Step 2 with Li-Ion (3.6 V a cell), 4 cells (14.4 V), capacity entered in mAh.
     Private Function AtBattery(f As frmNew, mAh As String) As ucStep2
-        f.Load_Step1()
         f.Load_Step2(True)
         f.ucS2.cboAkkusystem.SelectedIndex = 1
         f.ucS2.cboVoltage.SelectedIndex = 4
@@ -38,6 +38,8 @@ Public Class WizardTests
         Dim f As frmNew = NewWizard()
         f.Load_Step1()
         Assert.Same(f.ucS1, f.Panel1.Controls(0))
+        ' The open voltage stands beside its caption.
+        Assert.Equal(f.ucS1.Label5.Top, f.ucS1.lblBattVoltage.Top)
         f.Load_Step2()
         Assert.Same(f.ucS2, f.Panel1.Controls(0))
         f.Load_Step3()
