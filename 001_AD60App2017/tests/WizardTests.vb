@@ -110,6 +110,10 @@ Public Class WizardTests
         Assert.Equal(2.5, CDbl(f.ucS3.txtAmpere.Text))
         f.ucS3.btnNext.PerformClick()
         Assert.Equal("Pack A", f.ucS3b.txtAkku.Text)
+        ' Delete on the list removes the focused favourite from the file.
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(s.ListView1, {New KeyEventArgs(Keys.Delete)})
+        Assert.Equal(0, s.ListView1.Items.Count)
+        Assert.DoesNotContain("fav one", IO.File.ReadAllText(favFile))
         f.Dispose()
         IO.File.Delete(favFile)
     End Sub
