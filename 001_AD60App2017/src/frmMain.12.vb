@@ -62,11 +62,12 @@ Partial Public Class frmMain
         ' The same dialog instance is shown on every print and Shown fires each time. The flag
         ' limits the toolbar rebuild to the first showing; without it, buttons would be added
         ' again each time.
-        If PDFirstLoad Then
+        ' Mono's preview dialog has a ToolBar instead of this ToolStrip; it keeps its own buttons.
+        Dim toolStrip As ToolStrip = TryCast(PrintPreviewDialog1.Controls(1), ToolStrip)
+        If PDFirstLoad And toolStrip IsNot Nothing Then
             ' Assumes the preview dialog's toolbar is Controls(1) and that its print button has
             ' the key "printToolStripButton". If the key is not found, aItem is Nothing and the
             ' With block fails.
-            Dim toolStrip As ToolStrip = DirectCast(PrintPreviewDialog1.Controls(1), ToolStrip)
             Dim aItem = toolStrip.Items.Item("printToolStripButton")
             With aItem
                 ' The copied button keeps the built-in icon and text but calls PrintDialog_Show,

@@ -6,25 +6,8 @@ Imports System.Threading
 ' The main window (J1), saving a run (J15) and the number format box (J24).
 Public Class MainFormTests
 
-    ' The program starts with LANG set (README); the tests run under en-US likewise.
-    Private Sub InEnglish(job As Action)
-        Dim saved As CultureInfo = Thread.CurrentThread.CurrentCulture
-        Try
-            ModulePublic.rm = Nothing
-            Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
-            job()
-        Finally
-            ModulePublic.rm = Nothing
-            Thread.CurrentThread.CurrentCulture = saved
-        End Try
-    End Sub
-
     <Fact>
     Public Sub Start_LoadsWindowWithMenuTextsAndCulture()
-        InEnglish(AddressOf StartWindow)
-    End Sub
-
-    Private Sub StartWindow()
         Using f As New frmMain
             f.Show()
             Application.DoEvents()
@@ -40,10 +23,6 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Save_WritesAd60ThatOpensAgain_AndCsv()
-        InEnglish(AddressOf SaveAndOpen)
-    End Sub
-
-    Private Sub SaveAndOpen()
         Dim ad60 As String = Path.GetTempFileName(), csv As String = Path.GetTempFileName()
         Using f As New frmMain, g As New frmMain
             f.clsDat = New ClassData With {.ID_GUID = "g1", .ID_Lang = "en-US", .Bat_NennC = 2000, .Bat_NennU = 3.7, .Bat_NennWh = 7.4, .Discharge_Time = 3600, .Mess_Capacity = 1800, .Mess_Time = 2, .Opt_AkkuName = "cell A"}
@@ -65,13 +44,16 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub NumberFormatBox_SwitchesCulture()
-        InEnglish(Sub()
-                      Using f As New frmMain
-                          f.ComboBox1.SelectedIndex = 0
-                          Assert.Equal("de-DE", Thread.CurrentThread.CurrentCulture.Name)
-                          f.ComboBox1.SelectedIndex = 1
-                          Assert.Equal("en-US", Thread.CurrentThread.CurrentCulture.Name)
-                      End Using
-                  End Sub)
+        Dim before As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Try
+            Using f As New frmMain
+                f.ComboBox1.SelectedIndex = 0
+                Assert.Equal("de-DE", Thread.CurrentThread.CurrentCulture.Name)
+                f.ComboBox1.SelectedIndex = 1
+                Assert.Equal("en-US", Thread.CurrentThread.CurrentCulture.Name)
+            End Using
+        Finally
+            Thread.CurrentThread.CurrentCulture = before
+        End Try
     End Sub
 End Class
