@@ -646,9 +646,7 @@ Partial Public Class frmMain
                 Dim DataTempString As String = ""
                 Dim zahl As Short = Trim(Command.Substring(2, 3))
                 If zahl = 1 Then
-                    ' The end voltage is read as 5 characters here, not the 7 used in the
-                    ' measuring branch.
-                    DataTempString = Trim(Command.Substring(5, 5))
+                    DataTempString = Trim(Command.Substring(5, 7))
                     Dim EofVolt As Double = Int(DataTempString) / 1000
                     clsDat.Mess_EofOffVoltage = EofVolt
                     SerialPort1.Close()

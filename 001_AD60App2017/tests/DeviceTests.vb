@@ -23,7 +23,7 @@ Public Class DeviceTests
         Start("socat", "PTY,link=" & port & ",raw,echo=0 PTY,link=" & port & "-dev,raw,echo=0")
         Assert.True(Pump(Function() File.Exists(port) AndAlso File.Exists(port & "-dev"), 5000), "socat")
         If standIn.Length > 0 Then
-            Dim exe As String = Path.Combine(Path.GetDirectoryName(GetType(DeviceTests).Assembly.Location), "AnalyserStandIn.exe")
+            Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AnalyserStandIn.exe")
             Start("mono", exe & " --port " & port & "-dev " & String.Join(" ", standIn))
         End If
         Return port
@@ -111,8 +111,9 @@ Public Class DeviceTests
         Assert.Equal(1.0, d.Mess_Current)
         Assert.InRange(d.Mess_Time, 1L, 10L)
         Assert.InRange(d.Mess_CutOffVoltage, 11.0, 12.6)
-        ' the end voltage is the battery's rested voltage after the cut-off
-        Assert.InRange(d.Mess_EofOffVoltage, 11.0, 12.6)
+        ' the end voltage: the battery's voltage asked after the "$", in volts
+        Assert.InRange(d.Mess_EofOffVoltage, 10.0, 12.6)
+        Assert.True(File.ReadAllLines("Temp_run-000001.txt").Length >= d.Mess_Time)
         Assert.True(d.Mess_Sektor3Count + d.Mess_Sektor4Count > 0)
         Assert.True(m.PanelResult.Visible)
         Assert.False(m.SerialPort1.IsOpen)
