@@ -45,13 +45,13 @@ Public Class ucStep4
         Call ErzeugeSektoren()
         fN.frmM.Text = getRMValue("String20") & fN.frmM.clsDat.Dev_ComPort
 
+        Call fN.frmM.Start_Messung(False)
         If fN.frmM.clsDat.Mess_Art = enumMessArt.OHNE_MESSUNG Then
             fN.frmM.lblChangeCurrent.Visible = True
         Else
             Call fN.frmM.Show_StepProgressWindow(fN.frmM.clsDat.ArrListStufen.Count)
         End If
 
-        Call fN.frmM.Start_Messung(False)
         fN.pressStartMessung = True
         fN.Close()
     End Sub

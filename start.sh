@@ -1,0 +1,27 @@
+#!/usr/bin/env bash
+# Starts the AD60 App with the analyser stand-in on a socat pty pair whose one end is
+# /dev/ttyUSB0. Arguments starting with -- go to the stand-in (its battery and identity, see
+# stubs/AnalyserStandIn/AnalyserStandIn.cs), others to the program. Ends the stand-in and socat
+# when the program closes.
+set -euo pipefail
+cd "$(dirname "$0")"
+standin=() program=()
+while [ $# -gt 0 ]; do
+  case "$1" in --*) standin+=("$1" "$2"); shift 2 ;; *) program+=("$1"); shift ;; esac
+done
+
+dotnet build stubs/SerialLauncher/SerialLauncher.csproj -nologo -v q   # the program, the launcher, stubs/bin/ptyioctl.so
+dotnet build stubs/AnalyserStandIn/AnalyserStandIn.csproj -nologo -v q
+
+run=$(mktemp -d) socat_pid="" standin_pid=""
+trap 'kill $standin_pid $socat_pid 2>/dev/null; rm -rf "$run"' EXIT
+socat PTY,link=/dev/ttyUSB0,raw,echo=0 PTY,link="$run/device",raw,echo=0 &
+socat_pid=$!
+for _ in $(seq 50); do [ -e "$run/device" ] && break; sleep 0.1; done
+mono stubs/AnalyserStandIn/bin/Debug/net48/AnalyserStandIn.exe --port "$run/device" ${standin[@]+"${standin[@]}"} > "$run/standin.log" &
+standin_pid=$!
+
+case "${LANG:-C}" in C|C.*|POSIX) LANG=en_US.UTF-8 ;; esac
+x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a -s "-screen 0 1400x1000x24")
+LANG=$LANG MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/ptyioctl.so" ${x[@]+"${x[@]}"} \
+  mono stubs/SerialLauncher/bin/Debug/net48/SerialLauncher.exe ${program[@]+"${program[@]}"}
