@@ -725,7 +725,7 @@ Public Class ucStep3
     ''' Pre-charge and ramp exclude each other. Checking this zeroes the ramp, and a ramp above 0
     ''' unchecks this. A ramp of 0 does not uncheck, so the two handlers do not loop.
     ''' </summary>
-    Private Sub chkPre_Charge_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPre_Charge_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPre_Charge.CheckedChanged
         On Error Resume Next
         If chkPre_Charge.Checked Then
             numRampe.Value = 0
