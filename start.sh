@@ -7,7 +7,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 standin=() program=()
 while [ $# -gt 0 ]; do
-  case "$1" in --*) standin+=("$1" "$2"); shift 2 ;; *) program+=("$1"); shift ;; esac
+  case "$1" in --*) standin+=("$1" "$2"); shift 2 ;; *) program+=("$(realpath "$1")"); shift ;; esac
 done
 
 dotnet build stubs/SerialLauncher/SerialLauncher.csproj -nologo -v q   # the program, the launcher, stubs/bin/ptyioctl.so
@@ -23,5 +23,6 @@ standin_pid=$!
 
 case "${LANG:-C}" in C|C.*|POSIX) LANG=en_US.UTF-8 ;; esac
 x=(); [ -n "${DISPLAY:-}" ] || x=(xvfb-run -a -s "-screen 0 1400x1000x24")
-LANG=$LANG MONO_IOMAP=all LD_PRELOAD="$PWD/stubs/bin/ptyioctl.so" ${x[@]+"${x[@]}"} \
-  mono stubs/SerialLauncher/bin/Debug/net48/SerialLauncher.exe ${program[@]+"${program[@]}"}
+preload="$PWD/stubs/bin/ptyioctl.so"
+cd stubs/SerialLauncher/bin/Debug/net48   # the program's folder: its temp log goes there
+LANG=$LANG MONO_IOMAP=all LD_PRELOAD="$preload" ${x[@]+"${x[@]}"} mono SerialLauncher.exe ${program[@]+"${program[@]}"}
