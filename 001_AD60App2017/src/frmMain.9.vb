@@ -530,8 +530,9 @@ Partial Public Class frmMain
         If clsDat Is Nothing Then Exit Sub
         Dim myFNew As New frmNew
         myFNew.frmM = Me
-        myFNew.Load_Step3b(True)
+        ' Shown first: step 3b's Load clears its fields, so the run's data is filled in after it.
         myFNew.Show()
+        myFNew.Load_Step3b(True)
 
     End Sub
 #End Region
