@@ -27,7 +27,7 @@ Public Class frmChangeCurrent
         s = s.PadLeft(5, "0"c)
         lblSollA.Text = Int(s) / 1000
         frmM.SerialPort1.Write("M" & "@07000001" & s & "~")
-        clDat.Discharge_Current = s
+        clDat.Discharge_Current = Int(s) / 1000
     End Sub
 
     Private Sub berechne_Entladezeit_Konstant()

@@ -403,8 +403,8 @@ Partial Public Class frmMain
             Dim currValue As Double = 0.000
             Dim voltValue As Double = clsDat.Mess_StartU
 
-            ' The bounds are inclusive, so the loop runs Rampe_Sekunden + 1 times.
-            For i As Short = 0 To clsDat.Rampe_Sekunden
+            ' One row a ramp second, the last one at the first reading's current and voltage.
+            For i As Short = 0 To clsDat.Rampe_Sekunden - 1
 
                 currValue += IntervallCurrent
                 voltValue -= IntervallVoltage
