@@ -79,7 +79,7 @@ Public MustInherit Class DeviceRig
         Return m
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         For Each f As Form In forms
             f.Dispose()
         Next

@@ -18,17 +18,22 @@ Public Class RunTests
         Return m
     End Function
 
-    ' Acts, on the form's thread, on the first open form that match picks once one is shown: a
-    ' modal dialog or message box holds the code that opened it until it is answered.
+    Private ended As Boolean
+
+    ' Acts, on the form's thread, on the first shown form that match picks, within 30 s and while
+    ' the test runs: a modal dialog or message box holds the code that opened it until answered.
     Private Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
         Dim t As New Thread(Sub()
                                 Dim until As Date = Now.AddSeconds(30)
-                                Do While Now < until
+                                Do While Not ended AndAlso Now < until
                                     Thread.Sleep(100)
+                                    Dim f As Form = Nothing
                                     Try
-                                        Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(match)
-                                        If f IsNot Nothing AndAlso f.IsHandleCreated AndAlso f.Visible Then f.Invoke(act, f) : Return
-                                    Catch ex As InvalidOperationException
+                                        f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
+                                        If f IsNot Nothing Then f.Invoke(act, f) : Return
+                                    Catch ex As Exception
+                                        ' the forms changed while listed: look again; act failed: the test's asserts tell
+                                        If f IsNot Nothing Then Return
                                     End Try
                                 Loop
                             End Sub) With {.IsBackground = True}
@@ -51,6 +56,11 @@ Public Class RunTests
     Private Function LoggedMilliAmps(name As String) As Integer()
         Return File.ReadAllLines("Temp_" & name & "-000001.txt").Select(Function(l) CInt(l.Split(";"c)(0))).ToArray()
     End Function
+
+    Public Overrides Sub Dispose()
+        ended = True
+        MyBase.Dispose()
+    End Sub
 
     <Fact>
     Public Sub J10_StepProgram_PreChargeThenEachStepAtItsEndThenStop()
