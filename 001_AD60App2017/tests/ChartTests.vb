@@ -29,7 +29,7 @@ Public Class ChartTests
         Return file
     End Function
 
-    Private Sub InEnglish(job As Action(Of frmMain, String))
+    Friend Sub InEnglish(job As Action(Of frmMain, String))
         Dim old = Thread.CurrentThread.CurrentCulture
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         Dim file = WriteAd60()

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports System.Threading
 
 ' What the device and run tests share: the analyser stand-in (stubs/AnalyserStandIn) on a socat pty
@@ -79,7 +80,42 @@ Public MustInherit Class DeviceRig
         Return m
     End Function
 
+    Private ended As Boolean
+
+    ' Acts, on the form's thread, on the first shown form that match picks, within 30 s and while
+    ' the test runs: a modal dialog or message box holds the code that opened it until answered.
+    Protected Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
+        Dim t As New Thread(Sub()
+                                Dim until As Date = Now.AddSeconds(30)
+                                Do While Not ended AndAlso Now < until
+                                    Thread.Sleep(100)
+                                    Dim f As Form = Nothing
+                                    Try
+                                        f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
+                                        If f IsNot Nothing Then f.Invoke(act, f) : Return
+                                    Catch ex As Exception
+                                        ' the forms changed while listed: look again; act failed: the test's asserts tell
+                                        If f IsNot Nothing Then Return
+                                    End Try
+                                Loop
+                            End Sub) With {.IsBackground = True}
+        t.Start()
+    End Sub
+
+    Protected Sub AnswerMessage(result As DialogResult, Optional seen As List(Of String) = Nothing)
+        WhenShown(Function(f) f.GetType().Name = "MessageBoxForm",
+                  Sub(f)
+                      If seen IsNot Nothing Then seen.Add(f.Text)
+                      f.DialogResult = result
+                  End Sub)
+    End Sub
+
+    Protected Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        ended = True
         For Each f As Form In forms
             f.Dispose()
         Next

@@ -18,49 +18,10 @@ Public Class RunTests
         Return m
     End Function
 
-    Private ended As Boolean
-
-    ' Acts, on the form's thread, on the first shown form that match picks, within 30 s and while
-    ' the test runs: a modal dialog or message box holds the code that opened it until answered.
-    Private Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
-        Dim t As New Thread(Sub()
-                                Dim until As Date = Now.AddSeconds(30)
-                                Do While Not ended AndAlso Now < until
-                                    Thread.Sleep(100)
-                                    Dim f As Form = Nothing
-                                    Try
-                                        f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
-                                        If f IsNot Nothing Then f.Invoke(act, f) : Return
-                                    Catch ex As Exception
-                                        ' the forms changed while listed: look again; act failed: the test's asserts tell
-                                        If f IsNot Nothing Then Return
-                                    End Try
-                                Loop
-                            End Sub) With {.IsBackground = True}
-        t.Start()
-    End Sub
-
-    Private Sub AnswerMessage(result As DialogResult, Optional seen As List(Of String) = Nothing)
-        WhenShown(Function(f) f.GetType().Name = "MessageBoxForm",
-                  Sub(f)
-                      If seen IsNot Nothing Then seen.Add(f.Text)
-                      f.DialogResult = result
-                  End Sub)
-    End Sub
-
-    Private Sub Click(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-    End Sub
-
     ' The current of each logged row, in mA.
     Private Function LoggedMilliAmps(name As String) As Integer()
         Return File.ReadAllLines("Temp_" & name & "-000001.txt").Select(Function(l) CInt(l.Split(";"c)(0))).ToArray()
     End Function
-
-    Public Overrides Sub Dispose()
-        ended = True
-        MyBase.Dispose()
-    End Sub
 
     <Fact>
     Public Sub J10_StepProgram_PreChargeThenEachStepAtItsEndThenStop()

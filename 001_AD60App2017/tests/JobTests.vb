@@ -1,0 +1,251 @@
+Imports System.Reflection
+Imports System.Windows.Forms.DataVisualization.Charting
+
+' Jobs J7, J8, J17, J19, J22, J26, J27 and J28, each through the handlers the program wires to
+' them; the settings a test touches get their earlier values back when it ends.
+Public Class JobTests
+    Inherits DeviceRig
+
+    Private ReadOnly App As String = GetType(frmMain).Assembly.GetCustomAttribute(Of AssemblyProductAttribute)().Product
+    Private ReadOnly kept As New List(Of String())
+
+    Private Sub Keep(section As String, ParamArray keys As String())
+        For Each k In keys
+            kept.Add({section, k, GetSetting(App, section, k, vbNullChar)})
+        Next
+    End Sub
+
+    Private Sub Setting(section As String, key As String, value As String)
+        Keep(section, key)
+        SaveSetting(App, section, key, value)
+    End Sub
+
+    Private Sub KeepFormPositions(form As String)
+        Keep("FormPositions", {"_Top", "_Left", "_Height", "_Width", "_WindowState"}.Select(Function(s) form & s).ToArray())
+    End Sub
+
+    Private Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
+        For i As Integer = kept.Count - 1 To 0 Step -1
+            If kept(i)(2) = vbNullChar Then
+                Try : DeleteSetting(App, kept(i)(0), kept(i)(1)) : Catch : End Try
+            Else
+                SaveSetting(App, kept(i)(0), kept(i)(1), kept(i)(2))
+            End If
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub J7_OptionalInformation_RemembersHistory_RequiresFieldsWhenSetUp()
+        For Each k In {"txtAkku", "txtAkkuNo", "txtHersteller", "txtInfo", "txtKunde", "txtProjekt", "txtReferenz", "txtTester"}
+            Setting("CBO", k, "")
+        Next
+        Setting("TXT", "Remember", "1")
+        Setting("SETUP", "Pflichtfelder", "True")
+        Dim seen As New List(Of String)
+        AnswerMessage(DialogResult.OK, seen)
+        Dim f As frmNew = Wizard(NewMain())
+        f.Show()
+        f.Load_Step3b()
+        Dim s As ucStep3b = f.ucS3b
+        Assert.True(s.chkRemember.Checked)
+        s.txtAkku.Text = "Pack A"
+        s.btnNext.PerformClick()
+        ' the complaint number is missing: a message, and the step stays
+        Assert.Single(seen)
+        Assert.Null(f.ucS4)
+        s.txtProjekt.Text = "C1" : s.txtAkkuNo.Text = "I1" : s.txtInfo.Text = "L1 "
+        s.btnNext.PerformClick()
+        Assert.Same(f.ucS4, f.Panel1.Controls(0))
+        Assert.Equal({"Pack A", "I1", "L1", "C1"}, {f.frmM.clsDat.Opt_AkkuName, f.frmM.clsDat.Opt_ArtNr, f.frmM.clsDat.Opt_Infos, f.frmM.clsDat.Opt_Projekt})
+        ' the next wizard offers the remembered entries
+        Dim g As frmNew = Wizard(f.frmM)
+        g.Show()
+        g.Load_Step3b()
+        Assert.Equal({"Pack A"}, g.ucS3b.txtAkku.Items.Cast(Of String)())
+        Assert.Equal({"C1"}, g.ucS3b.txtProjekt.Items.Cast(Of String)())
+    End Sub
+
+    <Fact>
+    Public Sub J8_Summary_RiCurrentClampedToDevice_StartInNewWindow()
+        Setting("SETUP", "Ri", "0")
+        Dim m As frmMain = Prepared(Device("sum"))
+        Dim f As frmNew = Wizard(m)
+        f.Show()
+        f.Load_Step4()
+        Dim s As ucStep4 = f.ucS4
+        Assert.Equal("1 A", s.lblCurrent.Text)
+        Click(s.lblRiCurrent)
+        Assert.True(s.PanelRi.Visible)
+        s.txtRi.Text = "25.000"
+        Click(s.lblReturn)
+        ' the device gives 10 A at most
+        Assert.Equal("10000 mA", s.lblRiCurrent.Text)
+        Assert.Equal(10000S, m.clsDat.Mess_RiCurrent)
+        Assert.False(s.PanelRi.Visible)
+        Dim before = Application.OpenForms.OfType(Of frmMain)().ToList()
+        s.chkNewWindow.Checked = True
+        s.btnNext.PerformClick()
+        Dim added = Application.OpenForms.OfType(Of frmMain)().Except(before).ToList()
+        added.ForEach(Sub(x) x.Dispose())
+        Assert.Single(added)
+        Assert.Equal(2S, m.ActionStatus)
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub J17_EditLabel_EditsTheOptionalDataOfTheRun()
+        Setting("SETUP", "Pflichtfelder", "False")
+        Setting("TXT", "Remember", "0")
+        Dim m As frmMain = NewMain()
+        m.clsDat.Opt_AkkuName = "cell A" : m.clsDat.Opt_Tester = "T1"
+        Click(m.lblEditData)
+        Dim f As frmNew = Opened(Of frmNew)()
+        Dim s As ucStep3b = f.ucS3b
+        Assert.Equal({"cell A", "T1"}, {s.txtAkku.Text, s.txtTester.Text})
+        Assert.False(s.btnBack.Visible)
+        s.txtTester.Text = " T2 "
+        s.btnNext.PerformClick()
+        Assert.Equal("T2", m.clsDat.Opt_Tester)
+        Assert.Equal("cell A", m.clsDat.Opt_AkkuName)
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub J19_ChartControls_LegendLineTypeSectorChartSeriesDialog()
+        Keep("LAST", "Chart2")
+        Call New ChartTests().InEnglish(
+            Sub(m, file)
+                m.Show()
+                Dim legend As Legend = m.Chart1.Legends("Legend1")
+                Dim was As Boolean = legend.Enabled
+                Click(m.lblLegend)
+                Assert.NotEqual(was, legend.Enabled)
+                Click(m.Chart1)
+                Assert.Equal(was, legend.Enabled)
+                m.SplineToolStripMenuItem.PerformClick()
+                Assert.Equal(SeriesChartType.StepLine, m.Series1.ChartType)
+                m.LineToolStripMenuItem.PerformClick()
+                Assert.Equal(SeriesChartType.Line, m.Series1.ChartType)
+
+                Dim pie As Chart = m.PanelChart.Controls("Chart2")
+                Click(m.lblChangeChart)
+                Assert.True(pie.Visible And Not m.Chart1.Visible)
+                ' from style 4 the label cycles pie, exploded pie, two doughnuts
+                pie.Tag = 4
+                Dim styles As New List(Of String)
+                For i = 1 To 4
+                    Click(m.lblChartSeries)
+                    styles.Add(pie.Series(0).ChartType.ToString() & " " & pie.Series(0).Points(0)("Exploded"))
+                Next
+                Assert.Equal({"Pie false", "Pie true", "Doughnut true", "Doughnut false"}, styles)
+                Assert.Equal("4", GetSetting(App, "LAST", "Chart2"))
+                Click(m.lblChangeChart)
+                Assert.True(m.Chart1.Visible And Not pie.Visible)
+
+                Click(m.lblChartSeries)
+                Using c As frmChartSeries = Opened(Of frmChartSeries)()
+                    Assert.True(c.TopMost)
+                    c.CheckBox6.Checked = False
+                    Assert.False(m.Series2.Enabled)
+                    Assert.True(m.Series1.Enabled)
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J22_Setup_EachSettingKeptAfterCloseAndReopen()
+        KeepFormPositions("frmSetup")
+        Setting("SETUP", "MaxValues", "600") : Setting("SETUP", "MinorGrid", "False") : Setting("SETUP", "chkGenerateSaveName", "True")
+        Setting("SETUP", "chkViewRiChart", "False") : Setting("SETUP", "Pflichtfelder", "False") : Setting("SETUP", "cboArchiving", "0")
+        Setting("ARCHIVE", "Pfad", "/tmp/archive") : Setting("LOGO", "RadioStatus", "0") : Keep("LOGO", "Adress")
+        Dim points As Short = MaxChartPoints
+        Dim m As frmMain = NewMain()
+        Dim s As New frmSetup With {.f = m}
+        s.Show()
+        s.numChartPoints.Value = 1200
+        s.chkGenerateSaveName.Checked = False
+        s.chkViewRiChart.Checked = True
+        s.chkPflichtflder.Checked = True
+        s.cboArchiving.SelectedIndex = 1
+        s.rdbAdress.Checked = True
+        ' the address is saved when its box is left, the grid only when the user changes it
+        Dim focus = Sub(c As Control)
+                        s.TabControl1.SelectedTab = s.TabControl1.TabPages.Cast(Of TabPage).First(Function(t) t.Contains(c))
+                        Application.DoEvents()
+                        Assert.True(c.Focus())
+                    End Sub
+        focus(s.txtAdress)
+        s.txtAdress.Text = "Firm"
+        focus(s.chkMinorGrid)
+        s.chkMinorGrid.Checked = True
+        s.Close()
+        Assert.Equal(1200S, MaxChartPoints)
+        MaxChartPoints = points
+
+        s = New frmSetup With {.f = m}
+        s.Show()
+        Assert.Equal(1200D, s.numChartPoints.Value)
+        Assert.Equal({True, False, True, True}, {s.chkMinorGrid.Checked, s.chkGenerateSaveName.Checked, s.chkViewRiChart.Checked, s.chkPflichtflder.Checked})
+        Assert.Equal(1, s.cboArchiving.SelectedIndex)
+        Assert.Equal("/tmp/archive", s.txtFilePath.Text)
+        Assert.True(s.rdbAdress.Checked, "address mode " & GetSetting(App, "LOGO", "RadioStatus"))
+        Assert.Equal("Firm", s.txtAdress.Text)
+        s.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub J26_WindowSizeKept_MainWindowFontsFollowItsWidth()
+        KeepFormPositions("frmChangeCurrent")
+        Dim c As New frmChangeCurrent
+        c.Show()
+        c.Size = New Size(520, 410)
+        c.Close()
+        c = New frmChangeCurrent
+        c.Show()
+        Assert.Equal(New Size(520, 410), c.Size)
+        c.Dispose()
+
+        KeepFormPositions("frmMain")
+        Dim m As frmMain = NewMain()
+        m.Width = 900
+        Assert.True(Pump(Function() m.lblCapt_Current.Font.Unit = GraphicsUnit.Point AndAlso m.lblCapt_Current.Font.Size = 10, 3000), "small window")
+        m.Width = 1300
+        Assert.True(Pump(Function() m.lblCapt_Current.Font.Unit = GraphicsUnit.Pixel, 3000), "wide window")
+        Assert.Equal(Math.Round(m.lblCapt_Current.Height / 3), m.lblCapt_Current.Font.Size, 0)
+    End Sub
+
+    <Fact>
+    Public Sub J27_StepProgressWindow_CloseReopenByLabelOnTopMinimise()
+        Dim m As frmMain = NewMain()
+        m.clsDat.ArrListStufen = New ArrayList From {New arrProgrammAblauf(2, 11, 1000, 2, 1)}
+        m.Show_StepProgressWindow(1)
+        Using p As frmStepProgress = Opened(Of frmStepProgress)()
+            Assert.Equal(185, p.Height)
+            Click(p.lblClose)
+            Assert.False(p.Visible)
+            Click(m.lblViewStepProgress)
+            Assert.True(p.Visible)
+            p.chkOnTop.Checked = Not p.chkOnTop.Checked
+            Assert.Equal(p.chkOnTop.Checked, p.TopMost)
+            Click(p.lblMinMaxiMize)
+            Click(p.lblMinMaxiMize)
+            Assert.Equal(450, p.Height)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J28_LogoClick_OpensSetupOnTheLogoTab()
+        Dim m As frmMain = NewMain()
+        Click(m.picLogo)
+        Using s As frmSetup = Opened(Of frmSetup)()
+            Assert.Same(m, s.f)
+            Assert.True(s.Visible)
+            Assert.Equal(2, s.TabControl1.SelectedIndex)
+        End Using
+    End Sub
+End Class
