@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Windows.Forms.DataVisualization.Charting
 
-' Jobs J7, J8, J17, J19, J22, J26, J27 and J28, each through the handlers the program wires to
+' Jobs J7, J8, J17, J19, J20 (report page), J22, J26, J27 and J28, each through the handlers the program wires to
 ' them; the settings a test touches get their earlier values back when it ends.
 Public Class JobTests
     Inherits DeviceRig
@@ -157,6 +157,35 @@ Public Class JobTests
             End Sub)
     End Sub
 
+    ' J20: the report page, drawn by the page handler the print job adds to its document.
+    <Fact>
+    Public Sub J20_ReportPage_DrawsResultsVerdictAndOptionalData()
+        Setting("LOGO", "RadioStatus", "3")
+        Call New ChartTests().InEnglish(
+            Sub(m, file)
+                Dim page = Function(energyPercent As Short) As Bitmap
+                               m.clsDat.Mess_EnergyPrz = energyPercent
+                               Dim b As New Bitmap(1150, 800), area As New Rectangle(0, 0, 1150, 800)
+                               Using g As Graphics = Graphics.FromImage(b)
+                                   g.Clear(Color.White)
+                                   GetType(frmMain).GetMethod("pd_PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {Nothing, New Printing.PrintPageEventArgs(g, area, area, Nothing)})
+                               End Using
+                               Return b
+                           End Function
+                Dim ink = Function(b As Bitmap, r As Rectangle) String.Concat(From y In Enumerable.Range(r.Y, r.Height) From x In Enumerable.Range(r.X, r.Width)
+                                                                              Select If(b.GetPixel(x, y).GetBrightness() < 0.5, "#", "."))
+                Dim good As Bitmap = page(95), poor As Bitmap = page(40)
+                Dim verdictText As New Rectangle(5, 47, 150, 20), glyph As New Rectangle(5, 70, 150, 50)
+                Dim ratings As New Rectangle(265, 68, 100, 80), optionalData As New Rectangle(905, 50, 200, 90)
+                For Each r In {verdictText, glyph, ratings, optionalData}
+                    Assert.Contains("#", ink(good, r))
+                Next
+                Assert.NotEqual(ink(good, verdictText), ink(poor, verdictText))
+                Assert.NotEqual(ink(good, glyph), ink(poor, glyph))
+                Assert.Equal(ink(good, ratings), ink(poor, ratings))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub J22_Setup_EachSettingKeptAfterCloseAndReopen()
         KeepFormPositions("frmSetup")
@@ -193,7 +222,7 @@ Public Class JobTests
         Assert.Equal({True, False, True, True}, {s.chkMinorGrid.Checked, s.chkGenerateSaveName.Checked, s.chkViewRiChart.Checked, s.chkPflichtflder.Checked})
         Assert.Equal(1, s.cboArchiving.SelectedIndex)
         Assert.Equal("/tmp/archive", s.txtFilePath.Text)
-        Assert.True(s.rdbAdress.Checked, "address mode " & GetSetting(App, "LOGO", "RadioStatus"))
+        Assert.True(s.rdbAdress.Checked)
         Assert.Equal("Firm", s.txtAdress.Text)
         s.Dispose()
     End Sub
