@@ -1,8 +1,8 @@
 Imports System.Reflection
 Imports System.Windows.Forms.DataVisualization.Charting
 
-' Jobs J7, J8, J17, J19, J20 (report page), J22, J26, J27 and J28, each through the handlers the program wires to
-' them; the settings a test touches get their earlier values back when it ends.
+' Jobs J7, J8, J17, J19, J20 (report page), J22, J26, J27, J28 through the handlers the program
+' wires to them; the settings a test touches get their earlier values back when it ends.
 Public Class JobTests
     Inherits DeviceRig
 
@@ -15,9 +15,12 @@ Public Class JobTests
         Next
     End Sub
 
-    Private Sub Setting(section As String, key As String, value As String)
-        Keep(section, key)
-        SaveSetting(App, section, key, value)
+    ' Sets key, value, key, value ... of section for this test.
+    Private Sub Setting(section As String, ParamArray pairs As String())
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            Keep(section, pairs(i))
+            SaveSetting(App, section, pairs(i), pairs(i + 1))
+        Next
     End Sub
 
     Private Sub KeepFormPositions(form As String)
@@ -41,9 +44,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub J7_OptionalInformation_RemembersHistory_RequiresFieldsWhenSetUp()
-        For Each k In {"txtAkku", "txtAkkuNo", "txtHersteller", "txtInfo", "txtKunde", "txtProjekt", "txtReferenz", "txtTester"}
-            Setting("CBO", k, "")
-        Next
+        Setting("CBO", "txtAkku", "", "txtAkkuNo", "", "txtHersteller", "", "txtInfo", "", "txtKunde", "", "txtProjekt", "", "txtReferenz", "", "txtTester", "")
         Setting("TXT", "Remember", "1")
         Setting("SETUP", "Pflichtfelder", "True")
         Dim seen As New List(Of String)
@@ -118,80 +119,82 @@ Public Class JobTests
     <Fact>
     Public Sub J19_ChartControls_LegendLineTypeSectorChartSeriesDialog()
         Keep("LAST", "Chart2")
-        Call New ChartTests().InEnglish(
-            Sub(m, file)
-                m.Show()
-                Dim legend As Legend = m.Chart1.Legends("Legend1")
-                Dim was As Boolean = legend.Enabled
-                Click(m.lblLegend)
-                Assert.NotEqual(was, legend.Enabled)
-                Click(m.Chart1)
-                Assert.Equal(was, legend.Enabled)
-                m.SplineToolStripMenuItem.PerformClick()
-                Assert.Equal(SeriesChartType.StepLine, m.Series1.ChartType)
-                m.LineToolStripMenuItem.PerformClick()
-                Assert.Equal(SeriesChartType.Line, m.Series1.ChartType)
+        Call New ChartTests().InEnglish(AddressOf ChartControls)
+    End Sub
 
-                Dim pie As Chart = m.PanelChart.Controls("Chart2")
-                Click(m.lblChangeChart)
-                Assert.True(pie.Visible And Not m.Chart1.Visible)
-                ' from style 4 the label cycles pie, exploded pie, two doughnuts
-                pie.Tag = 4
-                Dim styles As New List(Of String)
-                For i = 1 To 4
-                    Click(m.lblChartSeries)
-                    styles.Add(pie.Series(0).ChartType.ToString() & " " & pie.Series(0).Points(0)("Exploded"))
-                Next
-                Assert.Equal({"Pie false", "Pie true", "Doughnut true", "Doughnut false"}, styles)
-                Assert.Equal("4", GetSetting(App, "LAST", "Chart2"))
-                Click(m.lblChangeChart)
-                Assert.True(m.Chart1.Visible And Not pie.Visible)
+    Private Sub ChartControls(m As frmMain, file As String)
+        m.Show()
+        Dim legend As Legend = m.Chart1.Legends("Legend1")
+        Dim was As Boolean = legend.Enabled
+        Click(m.lblLegend)
+        Assert.NotEqual(was, legend.Enabled)
+        Click(m.Chart1)
+        Assert.Equal(was, legend.Enabled)
+        m.SplineToolStripMenuItem.PerformClick()
+        Assert.Equal(SeriesChartType.StepLine, m.Series1.ChartType)
+        m.LineToolStripMenuItem.PerformClick()
+        Assert.Equal(SeriesChartType.Line, m.Series1.ChartType)
 
-                Click(m.lblChartSeries)
-                Using c As frmChartSeries = Opened(Of frmChartSeries)()
-                    Assert.True(c.TopMost)
-                    c.CheckBox6.Checked = False
-                    Assert.False(m.Series2.Enabled)
-                    Assert.True(m.Series1.Enabled)
-                End Using
-            End Sub)
+        Dim pie As Chart = m.PanelChart.Controls("Chart2")
+        Click(m.lblChangeChart)
+        Assert.True(pie.Visible And Not m.Chart1.Visible)
+        ' from style 4 the label cycles pie, exploded pie, two doughnuts
+        pie.Tag = 4
+        Dim styles As New List(Of String)
+        For i = 1 To 4
+            Click(m.lblChartSeries)
+            styles.Add(pie.Series(0).ChartType.ToString() & " " & pie.Series(0).Points(0)("Exploded"))
+        Next
+        Assert.Equal({"Pie false", "Pie true", "Doughnut true", "Doughnut false"}, styles)
+        Assert.Equal("4", GetSetting(App, "LAST", "Chart2"))
+        Click(m.lblChangeChart)
+        Assert.True(m.Chart1.Visible And Not pie.Visible)
+
+        Click(m.lblChartSeries)
+        Using c As frmChartSeries = Opened(Of frmChartSeries)()
+            Assert.True(c.TopMost)
+            c.CheckBox6.Checked = False
+            Assert.False(m.Series2.Enabled)
+            Assert.True(m.Series1.Enabled)
+        End Using
     End Sub
 
     ' J20: the report page, drawn by the page handler the print job adds to its document.
     <Fact>
     Public Sub J20_ReportPage_DrawsResultsVerdictAndOptionalData()
         Setting("LOGO", "RadioStatus", "3")
-        Call New ChartTests().InEnglish(
-            Sub(m, file)
-                Dim page = Function(energyPercent As Short) As Bitmap
-                               m.clsDat.Mess_EnergyPrz = energyPercent
-                               Dim b As New Bitmap(1150, 800), area As New Rectangle(0, 0, 1150, 800)
-                               Using g As Graphics = Graphics.FromImage(b)
-                                   g.Clear(Color.White)
-                                   GetType(frmMain).GetMethod("pd_PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {Nothing, New Printing.PrintPageEventArgs(g, area, area, Nothing)})
-                               End Using
-                               Return b
-                           End Function
-                Dim ink = Function(b As Bitmap, r As Rectangle) String.Concat(From y In Enumerable.Range(r.Y, r.Height) From x In Enumerable.Range(r.X, r.Width)
-                                                                              Select If(b.GetPixel(x, y).GetBrightness() < 0.5, "#", "."))
-                Dim good As Bitmap = page(95), poor As Bitmap = page(40)
-                Dim verdictText As New Rectangle(5, 47, 150, 20), glyph As New Rectangle(5, 70, 150, 50)
-                Dim ratings As New Rectangle(265, 68, 100, 80), optionalData As New Rectangle(905, 50, 200, 90)
-                For Each r In {verdictText, glyph, ratings, optionalData}
-                    Assert.Contains("#", ink(good, r))
-                Next
-                Assert.NotEqual(ink(good, verdictText), ink(poor, verdictText))
-                Assert.NotEqual(ink(good, glyph), ink(poor, glyph))
-                Assert.Equal(ink(good, ratings), ink(poor, ratings))
-            End Sub)
+        Call New ChartTests().InEnglish(AddressOf ReportPage)
+    End Sub
+
+    Private Sub ReportPage(m As frmMain, file As String)
+        Dim page = Function(energyPercent As Short) As Bitmap
+                       m.clsDat.Mess_EnergyPrz = energyPercent
+                       Dim b As New Bitmap(1150, 800), area As New Rectangle(0, 0, 1150, 800)
+                       Using g As Graphics = Graphics.FromImage(b)
+                           g.Clear(Color.White)
+                           GetType(frmMain).GetMethod("pd_PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {Nothing, New Printing.PrintPageEventArgs(g, area, area, Nothing)})
+                       End Using
+                       Return b
+                   End Function
+        Dim ink = Function(b As Bitmap, r As Rectangle) String.Concat(From y In Enumerable.Range(r.Y, r.Height) From x In Enumerable.Range(r.X, r.Width)
+                                                                      Select If(b.GetPixel(x, y).GetBrightness() < 0.5, "#", "."))
+        Dim good As Bitmap = page(95), poor As Bitmap = page(40)
+        Dim verdictText As New Rectangle(5, 47, 150, 20), glyph As New Rectangle(5, 70, 150, 50)
+        Dim ratings As New Rectangle(265, 68, 100, 80), optionalData As New Rectangle(905, 50, 200, 90)
+        For Each r In {verdictText, glyph, ratings, optionalData}
+            Assert.Contains("#", ink(good, r))
+        Next
+        Assert.NotEqual(ink(good, verdictText), ink(poor, verdictText))
+        Assert.NotEqual(ink(good, glyph), ink(poor, glyph))
+        Assert.Equal(ink(good, ratings), ink(poor, ratings))
     End Sub
 
     <Fact>
     Public Sub J22_Setup_EachSettingKeptAfterCloseAndReopen()
         KeepFormPositions("frmSetup")
-        Setting("SETUP", "MaxValues", "600") : Setting("SETUP", "MinorGrid", "False") : Setting("SETUP", "chkGenerateSaveName", "True")
-        Setting("SETUP", "chkViewRiChart", "False") : Setting("SETUP", "Pflichtfelder", "False") : Setting("SETUP", "cboArchiving", "0")
-        Setting("ARCHIVE", "Pfad", "/tmp/archive") : Setting("LOGO", "RadioStatus", "0") : Keep("LOGO", "Adress")
+        Setting("SETUP", "MaxValues", "600", "MinorGrid", "False", "chkGenerateSaveName", "True", "chkViewRiChart", "False", "Pflichtfelder", "False", "cboArchiving", "0")
+        Setting("ARCHIVE", "Pfad", "/tmp/archive")
+        Setting("LOGO", "RadioStatus", "0", "Adress", "")
         Dim points As Short = MaxChartPoints
         Dim m As frmMain = NewMain()
         Dim s As New frmSetup With {.f = m}
