@@ -13,6 +13,12 @@ done
 dotnet build stubs/SerialLauncher/SerialLauncher.csproj -nologo -v q   # the program, the launcher, stubs/bin/ptyioctl.so
 dotnet build stubs/AnalyserStandIn/AnalyserStandIn.csproj -nologo -v q
 
+# A printer for Print (J20): CUPS with its PDF queue, where none is set up (PDFs land in ~/PDF).
+if command -v cupsd >/dev/null && ! lpstat -d 2>/dev/null | grep -q ':'; then
+  pgrep -x cupsd >/dev/null || cupsd
+  lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null && lpadmin -d PDF
+fi
+
 run=$(mktemp -d) socat_pid="" standin_pid=""
 trap 'kill $standin_pid $socat_pid 2>/dev/null; rm -rf "$run"' EXIT
 socat PTY,link=/dev/ttyUSB0,raw,echo=0 PTY,link="$run/device",raw,echo=0 &

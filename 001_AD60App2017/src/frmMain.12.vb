@@ -84,6 +84,18 @@ Partial Public Class frmMain
             toolStrip.Items.Insert(8, ButtonPage)
             PDFirstLoad = False
         End If
+        ' Mono's preview has a ToolBar: its print button (Tag 0) gets Tag -1, so the dialog's own
+        ' handler leaves it to PrintDialog_Show, and a page-setup button beside its Close button.
+        Dim toolBar As ToolBar = TryCast(PrintPreviewDialog1.Controls(0), ToolBar)
+        If PDFirstLoad And toolBar IsNot Nothing Then
+            toolBar.Buttons(0).Tag = -1
+            AddHandler toolBar.ButtonClick, Sub(s, a) If a.Button Is toolBar.Buttons(0) Then PrintDialog_Show(s, a)
+            Dim ButtonPage As New Button With {.Text = getRMValue("String34"), .AutoSize = True, .Top = 2,
+                .Left = toolBar.Controls.OfType(Of Button)().First().Right + 4}
+            AddHandler ButtonPage.Click, AddressOf PageDialog_Show
+            toolBar.Controls.Add(ButtonPage)
+            PDFirstLoad = False
+        End If
     End Sub
 
     Private Sub PageDialog_Show(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -97,6 +109,8 @@ Partial Public Class frmMain
 
     Private Sub PrintDialog_Show(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            ' Mono's preview leaves its own print controller on the document: print to the printer.
+            pd_PrintDoc.PrintController = New StandardPrintController
             pd_PrintDoc.Print()
         End If
     End Sub
