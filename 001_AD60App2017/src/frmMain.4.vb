@@ -419,7 +419,7 @@ Partial Public Class frmMain
                 sb.Append(";")
                 sb.Append(FormatNumber(voltValue, 2))
                 sb.Append(";")
-                sb.Append(intSek)
+                sb.Append(i)
                 sb.Append(";")
                 sb.Append(0)
                 sb.Append(";")

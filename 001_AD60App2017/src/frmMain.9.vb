@@ -219,7 +219,6 @@ Partial Public Class frmMain
         errSB.AppendLine(arrString)
         errSB.AppendLine(" ")
         Dim arrData As String() = arrString.Split("#")
-        Dim sb As StringBuilder = New StringBuilder()
 
 
         Dim iSpannung As String
@@ -272,16 +271,14 @@ Partial Public Class frmMain
                 Series2.Points.AddXY(iZeit, System.Convert.ToDouble(valSpannung))
                 errSB.AppendLine("Set Chart-Points: " & iZeit & " | " & valStrom & " | " & valSpannung)
                 If boolRi Then
-                    ' Convert.ToInt64 accepts only whole-number text; an Ri such as "12.5" throws
-                    ' FormatException.
-                    SeriesRi.Points.AddXY(iZeit, System.Convert.ToInt64(iRi))
+                    ' A run logs Ri with two decimals; CLng rounds it as the live chart does.
+                    SeriesRi.Points.AddXY(iZeit, CLng(iRi))
                 End If
                 Counter = 0
                 ChartZaehler += 1
             End If
             Counter += 1
             Zaehler += 1
-            sb.AppendLine(strDaten)
         Next
 
         ' ChartZaehler counts plotted points and is compared with Mess_Time. When thinning left
@@ -292,7 +289,7 @@ Partial Public Class frmMain
             Series2.Points.AddXY(CStr(clsDat.Mess_Time) & " ", System.Convert.ToDouble(Int(iSpannung) / 1000))
             errSB.AppendLine("Set Last Chart-Point: " & CStr(clsDat.Mess_Time) & " | " & System.Convert.ToDouble(iStrom) & " | " & System.Convert.ToDouble(Int(iSpannung) / 1000))
             If boolRi Then
-                SeriesRi.Points.AddXY(CStr(clsDat.Mess_Time) & " ", System.Convert.ToInt64(iRi))
+                SeriesRi.Points.AddXY(CStr(clsDat.Mess_Time) & " ", CLng(iRi))
             End If
 
         End If
@@ -303,9 +300,9 @@ Partial Public Class frmMain
         Else
             Chart1.ChartAreas(0).AxisY2.Title = CStr(getRMValue("String44"))
         End If
-        ' Rows are kept one per line by AppendLine, not joined with '#' as in the file.
-        ' Save_Messung writes this text back unchanged when myAL is empty.
-        clsDat.Mess_Series = sb.ToString
+        ' Rows are kept joined with '#' as in the file; Save_Messung writes this text back
+        ' unchanged when myAL is empty.
+        clsDat.Mess_Series = arrString
         Load_Chart2()
         lblStatus.Text = Path.GetFileName(Pfad)
         TimerSizeChange.Enabled = True
@@ -454,8 +451,8 @@ Partial Public Class frmMain
     End Function
     Private Sub Save2CSVopenFormat(Datei As String)
 
-        ' openEnergy data format
-        Dim arrData As String() = clsDat.Mess_Series.Split(New String() {Environment.NewLine}, StringSplitOptions.None)
+        ' openEnergy data format; as in Save2CSV, the readings of a run in myAL come before a loaded series.
+        Dim arrData As String() = If(myAL.Count > 0, TryCast(myAL.ToArray(GetType(String)), String()), clsDat.Mess_Series.Split("#"))
 
         Dim sb As StringBuilder = New StringBuilder()
         sb.AppendLine("ID;Date;DateUtc;Input Voltage;Voltage;Current;Capacity;Power;Cell 1;Cell 2;Cell 3;Cell 4;Cell 5;Cell 6;Cell 7;Cell 8;Cell 9;Cell 10;Int. Temperature;Ext. Temperature;Break;BreakName;BreakDetails;InFolder;RowDetails;SensorReconfig")

@@ -76,9 +76,9 @@ Public Class ucStep3
         On Error Resume Next
 
         If chkBenutzerdefiniert.Checked Then
-            ' A count of 0 after subtracting the new-row placeholder means no stages; Next then
-            ' does nothing and shows no message.
-            If (DataGridView1.Rows.Count - 1) = 0 Then Exit Sub
+            ' A count of 0 or less after subtracting the new-row placeholder (a cleared grid has
+            ' none) means no stages; Next then does nothing and shows no message.
+            If (DataGridView1.Rows.Count - 1) <= 0 Then Exit Sub
             If Not isDataGridViewComplete() Then
                 MsgBox("Bitte füllen Sie die Stufen vollständig aus!")
                 Exit Sub
@@ -649,8 +649,9 @@ Public Class ucStep3
     Private Sub StufeLöschenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StufeLöschenToolStripMenuItem.Click
         On Error Resume Next
 
-        ' Stage numbers and totals are not recomputed after the removal.
+        ' Stage numbers are not recomputed after the removal; the totals are.
         DataGridView1.CurrentRow.DataBoundItem.Delete()
+        Berechne_GesamtWerte()
 
     End Sub
 

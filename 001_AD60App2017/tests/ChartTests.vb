@@ -4,8 +4,8 @@ Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms.DataVisualization.Charting
 
-' J16 and J18: a .ad60 file opened through frmMain.Open_New_Chart reaches the charts, and the
-' chart menu's CSV exports write its rows.
+' A .ad60 file opened through frmMain.Open_New_Chart: its sectors in the pie chart. JobTests opens
+' this file for the chart controls (J19) and the report page (J20).
 Public Class ChartTests
 
     ' Rows are mA;V;seconds;mAh;Wh;avgV;temp;Ri, as a run writes them.
@@ -45,37 +45,12 @@ Public Class ChartTests
     End Sub
 
     <Fact>
-    Public Sub OpenNewChart_DrawsCurvesAndSectorPie()
+    Public Sub OpenNewChart_SectorPieShowsRoundedShares()
         InEnglish(Sub(f, file)
-                      ' field 1 is the voltage curve, field 0 (mA) the current curve in A
-                      Assert.Equal({12.6, 12.1, 11.5}, f.Series1.Points.Select(Function(p) p.YValues(0)).ToArray())
-                      Assert.Equal({0.5, 2.0, 2.0}, f.Series2.Points.Select(Function(p) p.YValues(0)).ToArray())
-                      Assert.Equal("Default", f.Series1.ChartArea)
-                      Assert.Equal("ChartAreaStrom", f.Series2.ChartArea)
                       ' 30, 50, 20, 20 of 120 as rounded percentages, one point per sector
                       Dim pie = CType(f.PanelChart.Controls("Chart2"), Chart).Series(0)
                       Assert.Equal({25.0, 42.0, 17.0, 17.0}, pie.Points.Select(Function(p) p.YValues(0)).ToArray())
                       Assert.StartsWith("42% (", pie.Points(1).AxisLabel)
-                  End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub CsvExports_WriteTheOpenedRows()
-        InEnglish(Sub(f, file)
-                      Dim csv = file & ".csv"
-                      Try
-                          GetType(frmMain).GetMethod("Save2CSV", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {csv})
-                          Dim lines = IO.File.ReadAllLines(csv).Where(Function(l) l <> "").ToArray()
-                          Assert.Equal(4, lines.Length)
-                          Assert.Equal("2000;11.50;2;1;0.02;12.067;0;42", lines(3))
-                          ' the open format takes one line per row
-                          GetType(frmMain).GetMethod("Save2CSVopenFormat", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {csv})
-                          lines = IO.File.ReadAllLines(csv)
-                          Assert.True(lines.Length >= 4)
-                          Assert.StartsWith(";;;;12.10;", lines(2))
-                      Finally
-                          IO.File.Delete(csv)
-                      End Try
                   End Sub)
     End Sub
 End Class

@@ -13,12 +13,18 @@ Public Class DataFileTests
             .Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToArray()
     End Function
 
-    <Fact>
-    Public Sub StepGrid_LoadsShippedTable_DuplicatesAndDeletesSteps()
-        ' A favourite whose step file is the shipped table (children 13 and 15: custom, step file).
+    ' Writes favourite "0", whose step file is the shipped table (children 13 and 15: custom, step
+    ' file), and returns the favourites file.
+    Friend Shared Function ShippedTableFavourite() As String
         Dim fav As String = Path.Combine(Path.GetDirectoryName(GetType(ucStep3).Assembly.Location), "myAD60Fav.xml")
         Dim kids = Enumerable.Range(0, 16).Select(Function(i) $"<c{i}>{If(i = 13, "1", If(i = 15, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "step-ri0.xml"), "0"))}</c{i}>")
         File.WriteAllText(fav, $"<Favs><Fav a0="""" a1="""" a2="""" a3=""1"" a4=""3"">{String.Concat(kids)}</Fav></Favs>")
+        Return fav
+    End Function
+
+    <Fact>
+    Public Sub StepGrid_LoadsShippedTable_DuplicatesAndDeletesSteps()
+        Dim fav As String = ShippedTableFavourite()
         Dim host As New Form, u As New ucStep3
         host.Controls.Add(u)
         host.Show()

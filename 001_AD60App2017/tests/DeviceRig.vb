@@ -8,7 +8,7 @@ Imports System.Threading
 Public MustInherit Class DeviceRig
     Implements IDisposable
 
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "ad60-" & Guid.NewGuid().ToString("N"))
+    Protected ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "ad60-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly names As New List(Of String)
     Private ReadOnly started As New List(Of Process)
     Private ReadOnly forms As New List(Of Form)

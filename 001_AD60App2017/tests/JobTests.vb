@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Windows.Forms.DataVisualization.Charting
 
-' Jobs J7, J8, J17, J19, J20 (report page), J22, J26, J27, J28 through the handlers the program
+' Jobs J7, J8, J15 to J18, J19, J20 (report page), J22, J26, J27, J28 through the handlers the program
 ' wires to them; the settings a test touches get their earlier values back when it ends.
 Public Class JobTests
     Inherits DeviceRig
@@ -98,22 +98,68 @@ Public Class JobTests
         Assert.True(f.IsDisposed)
     End Sub
 
+    Private Sub Run(f As frmMain, method As String, ParamArray args As Object())
+        GetType(frmMain).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Sub
+
+    Private Function Curve(s As Series) As Double()
+        Return s.Points.Select(Function(p) p.YValues(0)).ToArray()
+    End Function
+
+    ' A run of the stand-in saved (J15) and opened as Open does (J16), its optional data edited
+    ' with the Edit label and saved again (J17), and exported to both CSV formats (J18) after the
+    ' run and after each open.
     <Fact>
-    Public Sub J17_EditLabel_EditsTheOptionalDataOfTheRun()
+    Public Sub J15_J18_SavedRun_OpensWithRi_EditedSavedAgain_Exported()
         Setting("SETUP", "Pflichtfelder", "False")
         Setting("TXT", "Remember", "0")
-        Dim m As frmMain = NewMain()
-        m.clsDat.Opt_AkkuName = "cell A" : m.clsDat.Opt_Tester = "T1"
-        Click(m.lblEditData)
+        Dim m As frmMain = Prepared(Device("saved", "--capacity", "3"))
+        ' at 3 A the Ri, the voltage drop over the current, has decimals
+        m.clsDat.Discharge_Current = 3 : m.clsDat.Discharge_Time = 3600
+        m.clsDat.Opt_AkkuName = "cell A" : m.clsDat.Opt_Tester = "T1" : m.clsDat.ID_GUID = Guid.NewGuid().ToString()
+        m.Start_Messung()
+        Assert.True(Pump(Function() m.ActionStatus = 3, 30000), "the run did not end")
+        Dim readings As String() = IO.File.ReadAllLines("Temp_saved-000001.txt")
+        ' Ri logged with decimals
+        Assert.Contains(readings, Function(r) r.Split(";"c)(7).Contains("."))
+        Dim exported = Sub(w As frmMain)
+                           For Each export In {"Save2CSV", "Save2CSVopenFormat"}
+                               Run(w, export, IO.Path.Combine(dir, "run.csv"))
+                               Dim rows = IO.File.ReadAllLines(IO.Path.Combine(dir, "run.csv")).Skip(1)
+                               Assert.Equal(readings.Length, rows.Distinct().Count())
+                               Assert.Equal(readings.Length, rows.Count())
+                           Next
+                       End Sub
+        exported(m)
+        Dim openAs = Function(file As String) As frmMain
+                         Dim g As frmMain = NewMain()
+                         Run(g, "Open_XML", file, False)
+                         Return g
+                     End Function
+        Run(m, "Save_Messung", IO.Path.Combine(dir, "run1.ad60"))
+        Dim g1 As frmMain = openAs(IO.Path.Combine(dir, "run1.ad60"))
+        Assert.True(g1.PanelResult.Visible)
+        Assert.Equal(Curve(m.SeriesRi), Curve(g1.SeriesRi).Take(m.SeriesRi.Points.Count))
+        Assert.Equal(Curve(m.Series2), Curve(g1.Series2).Take(m.Series2.Points.Count))
+        Assert.Equal(readings.Select(Function(r) CDbl(r.Split(";"c)(1))), Curve(g1.Series1).Take(readings.Length))
+        exported(g1)
+
+        Click(g1.lblEditData)
         Dim f As frmNew = Opened(Of frmNew)()
         Dim s As ucStep3b = f.ucS3b
         Assert.Equal({"cell A", "T1"}, {s.txtAkku.Text, s.txtTester.Text})
         Assert.False(s.btnBack.Visible)
         s.txtTester.Text = " T2 "
         s.btnNext.PerformClick()
-        Assert.Equal("T2", m.clsDat.Opt_Tester)
-        Assert.Equal("cell A", m.clsDat.Opt_AkkuName)
         Assert.True(f.IsDisposed)
+        Run(g1, "Save_Messung", IO.Path.Combine(dir, "run2.ad60"))
+        Dim g2 As frmMain = openAs(IO.Path.Combine(dir, "run2.ad60"))
+        Assert.Equal({"cell A", "T2"}, {g2.clsDat.Opt_AkkuName, g2.clsDat.Opt_Tester})
+        Assert.Equal(g1.clsDat.Mess_Capacity, g2.clsDat.Mess_Capacity)
+        For Each c In {Function(g As frmMain) g.Series1, Function(g As frmMain) g.Series2, Function(g As frmMain) g.SeriesRi}
+            Assert.Equal(Curve(c(g1)), Curve(c(g2)))
+        Next
+        exported(g2)
     End Sub
 
     <Fact>

@@ -18,9 +18,9 @@ Public Class RunTests
         Return m
     End Function
 
-    ' The current of each logged row, in mA.
-    Private Function LoggedMilliAmps(name As String) As Integer()
-        Return File.ReadAllLines("Temp_" & name & "-000001.txt").Select(Function(l) CInt(l.Split(";"c)(0))).ToArray()
+    ' Field field of each logged row: 0 the current in mA, 2 the time in seconds.
+    Private Function Logged(name As String, Optional field As Integer = 0) As Integer()
+        Return File.ReadAllLines("Temp_" & name & "-000001.txt").Select(Function(l) CInt(l.Split(";"c)(field))).ToArray()
     End Function
 
     <Fact>
@@ -36,7 +36,7 @@ Public Class RunTests
         Assert.True(Pump(Function() m.ActionStatus = 3, 30000), "the run did not end")
         Assert.Single(seen)
         Assert.Equal(4L, m.clsDat.Mess_Time)
-        Assert.Equal({1000, 1000, 1000, 2000, 2000}, LoggedMilliAmps("steps"))
+        Assert.Equal({1000, 1000, 1000, 2000, 2000}, Logged("steps"))
         Assert.True(m.PanelResult.Visible)
     End Sub
 
@@ -45,7 +45,8 @@ Public Class RunTests
         Dim m As frmMain = Started("ramp", Sub(d) d.Rampe_Sekunden = 3, "--capacity", "3")
         Assert.True(Pump(Function() m.ActionStatus = 3, 30000), "the run did not end")
         ' one row and point a ramp second, climbing to the first reading (1 A at 3 s)
-        Assert.Equal({333, 667, 1000, 1000}, LoggedMilliAmps("ramp").Take(4))
+        Assert.Equal({333, 667, 1000, 1000}, Logged("ramp").Take(4))
+        Assert.Equal({0, 1, 2, 3}, Logged("ramp", 2).Take(4))
         Assert.Equal({"0 sec.", "1 sec.", "2 sec.", "3 sec."}, m.Series2.Points.Take(4).Select(Function(p) p.AxisLabel))
         Assert.Equal({0.3, 0.7, 1.0, 1.0}, m.Series2.Points.Take(4).Select(Function(p) p.YValues(0)))
     End Sub

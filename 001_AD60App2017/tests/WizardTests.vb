@@ -118,13 +118,19 @@ Public Class WizardTests
         IO.File.Delete(favFile)
     End Sub
 
-    <Fact>
-    Public Sub DischargeCurrent_PresetsCapAndCustomLimit()
+    ' Step 3 for 4 Li-Ion cells (16.8 V full, 10 V cut-off) of mAh.
+    Private Function AtDischarge(mAh As Integer) As frmNew
         Dim f As frmNew = NewWizard()
         With f.frmM.clsDat
-            .Cell_Seriell = 4 : .Cell_ChargeU = 4.2 : .Cell_CutOfU = 2.5 : .Bat_NennC = 2600
+            .Cell_Seriell = 4 : .Cell_ChargeU = 4.2 : .Cell_CutOfU = 2.5 : .Bat_NennC = mAh
         End With
         f.Load_Step3()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub DischargeCurrent_PresetsCapAndCustomLimit()
+        Dim f As frmNew = AtDischarge(2600)
         ' 100 W / 16.8 V gives 6 A; 0.5C is 1.3 A and is chosen.
         Assert.Equal("6A", f.ucS3.lblMaxA.Text)
         Assert.True(f.ucS3.rdb_05C.Checked)
@@ -139,14 +145,38 @@ Public Class WizardTests
         f.Dispose()
 
         ' 0.5C above the limit: only a custom current, set to the limit.
-        f = NewWizard()
-        With f.frmM.clsDat
-            .Cell_Seriell = 4 : .Cell_ChargeU = 4.2 : .Cell_CutOfU = 2.5 : .Bat_NennC = 20000
-        End With
-        f.Load_Step3()
+        f = AtDischarge(20000)
         Assert.False(f.ucS3.rdb_05C.Enabled)
         Assert.True(f.ucS3.rdb_Custom.Checked)
         Assert.Equal("6", f.ucS3.txtAmpere.Text)
+        f.Dispose()
+    End Sub
+
+    ' J6: the shipped table (a zero row and one hour at 1000 mA) with the hour duplicated; a delete
+    ' recomputes the totals that step 4 shows, and a cleared grid is no program at all.
+    <Fact>
+    Public Sub StepProgram_DeleteRecomputesTotals_ClearedGridRefused()
+        Dim f As frmNew = AtDischarge(2600)
+        Dim s As ucStep3 = f.ucS3
+        Dim fav As String = DataFileTests.ShippedTableFavourite()
+        s.Load_Favorit("0")
+        IO.File.Delete(fav)
+        s.DataGridView1.CurrentCell = s.DataGridView1.Rows(1).Cells(1)
+        s.StufenDuplizierenToolStripMenuItem.PerformClick()
+        s.DataGridView1.CurrentCell = s.DataGridView1.Rows(0).Cells(1)
+        s.StufeLöschenToolStripMenuItem.PerformClick()
+        ' the two hours left, the duplicate among them
+        Assert.Equal("02:00:00", s.lblVal_DischargeTime.Text)
+        s.btnNext.PerformClick()
+        f.ucS3b.btnNext.PerformClick()
+        Assert.StartsWith("7200 sec.", f.ucS4.lblTime.Text)
+
+        f.Load_Step3()
+        s.GridLeerenToolStripMenuItem.PerformClick()
+        f.frmM.clsDat.Mess_Art = 0
+        s.btnNext.PerformClick()
+        Assert.Same(s, f.Panel1.Controls(0))
+        Assert.Equal(0S, f.frmM.clsDat.Mess_Art)
         f.Dispose()
     End Sub
 End Class
