@@ -405,9 +405,15 @@ Partial Public Class frmMain
             MyXmlWriter.WriteEndDocument()
         End Using
     End Sub
+    ''' <summary>
+    ''' The rows both CSV exports write: as in Save_Messung, the readings of a run in myAL come
+    ''' before a loaded series.
+    ''' </summary>
+    Private Function Get_Readings() As String()
+        Return If(myAL.Count > 0, TryCast(myAL.ToArray(GetType(String)), String()), clsDat.Mess_Series.Split("#"))
+    End Function
     Private Sub Save2CSV(Datei As String)
-        ' As in Save_Messung, the readings of a run in myAL come before a loaded series.
-        Dim arrData As String() = If(myAL.Count > 0, TryCast(myAL.ToArray(GetType(String)), String()), clsDat.Mess_Series.Split("#"))
+        Dim arrData As String() = Get_Readings()
         Dim sb As StringBuilder = New StringBuilder()
         ' The header is written once, and rows follow exactly as stored, split only at '#'.
         sb.AppendLine("Current;Voltage;Time;Capacity;Wh;AVG-Voltage;Temp;Ri;Date")
@@ -451,8 +457,8 @@ Partial Public Class frmMain
     End Function
     Private Sub Save2CSVopenFormat(Datei As String)
 
-        ' openEnergy data format; as in Save2CSV, the readings of a run in myAL come before a loaded series.
-        Dim arrData As String() = If(myAL.Count > 0, TryCast(myAL.ToArray(GetType(String)), String()), clsDat.Mess_Series.Split("#"))
+        ' openEnergy data format
+        Dim arrData As String() = Get_Readings()
 
         Dim sb As StringBuilder = New StringBuilder()
         sb.AppendLine("ID;Date;DateUtc;Input Voltage;Voltage;Current;Capacity;Power;Cell 1;Cell 2;Cell 3;Cell 4;Cell 5;Cell 6;Cell 7;Cell 8;Cell 9;Cell 10;Int. Temperature;Ext. Temperature;Break;BreakName;BreakDetails;InFolder;RowDetails;SensorReconfig")
