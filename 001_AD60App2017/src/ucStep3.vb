@@ -644,6 +644,7 @@ Public Class ucStep3
 
         Next
         DataGridView1.DataSource = gTable
+        Berechne_GesamtWerte()
     End Sub
 
     Private Sub StufeLöschenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StufeLöschenToolStripMenuItem.Click

@@ -152,10 +152,11 @@ Public Class WizardTests
         f.Dispose()
     End Sub
 
-    ' J6: the shipped table (a zero row and one hour at 1000 mA) with the hour duplicated; a delete
-    ' recomputes the totals that step 4 shows, and a cleared grid is no program at all.
+    ' J6: the shipped table (a zero row and one hour at 1000 mA) with the hour duplicated twice and
+    ' once deleted; each duplicate and delete recomputes the totals that step 4 shows, and a
+    ' cleared grid is no program at all.
     <Fact>
-    Public Sub StepProgram_DeleteRecomputesTotals_ClearedGridRefused()
+    Public Sub StepProgram_DuplicateAndDeleteRecomputeTotals_ClearedGridRefused()
         Dim f As frmNew = AtDischarge(2600)
         Dim s As ucStep3 = f.ucS3
         Dim fav As String = DataFileTests.ShippedTableFavourite()
@@ -163,7 +164,12 @@ Public Class WizardTests
         IO.File.Delete(fav)
         s.DataGridView1.CurrentCell = s.DataGridView1.Rows(1).Cells(1)
         s.StufenDuplizierenToolStripMenuItem.PerformClick()
-        s.DataGridView1.CurrentCell = s.DataGridView1.Rows(0).Cells(1)
+        Assert.Equal("02:00:00", s.lblVal_DischargeTime.Text)
+        Assert.Equal("2000 mA", s.lblVal_mAh.Text)
+        s.DataGridView1.CurrentCell = s.DataGridView1.Rows(1).Cells(1)
+        s.StufenDuplizierenToolStripMenuItem.PerformClick()
+        Assert.Equal("03:00:00", s.lblVal_DischargeTime.Text)
+        s.DataGridView1.CurrentCell = s.DataGridView1.Rows(1).Cells(1)
         s.StufeLöschenToolStripMenuItem.PerformClick()
         ' the two hours left, the duplicate among them
         Assert.Equal("02:00:00", s.lblVal_DischargeTime.Text)
