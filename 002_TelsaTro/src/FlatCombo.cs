@@ -6,8 +6,8 @@ using System.Drawing.Text;
 namespace TelsaTro
 {
     /// <summary>
-    /// A ComboBox that lets the system paint first, then paints over its client area with a flat
-    /// fill and a custom drop button and arrow.
+    /// A ComboBox that lets the system paint first, then paints over its client area a flat
+    /// frame and a custom drop button and arrow.
     /// </summary>
     public class FlatCombo : ComboBox
     {
@@ -29,6 +29,7 @@ namespace TelsaTro
             set
             {
                 _ButtonColor = value;
+                DropButtonBrush.Dispose();
                 DropButtonBrush = new SolidBrush(ButtonColor);
                 this.Invalidate();
             }
@@ -46,11 +47,11 @@ namespace TelsaTro
                 case 0xF:
                     {
                         Graphics g = this.CreateGraphics();
-                        Pen p = new Pen(Color.White, 2.0F);
+                        Pen p = new Pen(BorderBrush, 2.0F);
                         Rectangle r;
-                        // This covers the whole client rectangle with the border brush, so the
-                        // hover and focus highlight shows as the background colour.
-                        g.FillRectangle(BorderBrush, this.ClientRectangle);
+                        // A frame two pixels wide in the border brush around the client area, so
+                        // the hover and focus highlight shows around the text the system drew.
+                        g.DrawRectangle(p, 1, 1, this.ClientRectangle.Width - 2, this.ClientRectangle.Height - 2);
                         // The drop button is a strip 12 pixels wide, 3 pixels in from the right
                         // and inset 3 pixels top and bottom.
                         r = new Rectangle(this.Width - 15, 3, 12, this.Height - 6);
@@ -65,6 +66,7 @@ namespace TelsaTro
                         Arrow.AddLine(pointF2, pointF3);
                         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.HighQuality;
                         // The arrow switches to the highlight text colour while the list is open.
+                        ArrowBrush.Dispose();
                         if ((DroppedDown == true))
                         {
                             ArrowBrush = new SolidBrush(SystemColors.HighlightText);
@@ -74,6 +76,9 @@ namespace TelsaTro
                             ArrowBrush = new SolidBrush(SystemColors.ControlText);
                         }
                         g.FillPath(ArrowBrush, Arrow);
+                        Arrow.Dispose();
+                        p.Dispose();
+                        g.Dispose();
                         break;
                     }
             }
@@ -82,6 +87,7 @@ namespace TelsaTro
         protected override void OnMouseEnter(EventArgs e)
         {
             base.OnMouseEnter(e);
+            BorderBrush.Dispose();
             BorderBrush = new SolidBrush(SystemColors.Highlight);
             this.Invalidate();
         }
@@ -93,6 +99,7 @@ namespace TelsaTro
             // case.
             if ((Focused == false))
             {
+                BorderBrush.Dispose();
                 BorderBrush = new SolidBrush(SystemColors.Window);
                 this.Invalidate();
             }
@@ -101,6 +108,7 @@ namespace TelsaTro
         protected override void OnLostFocus(EventArgs e)
         {
             base.OnLostFocus(e);
+            BorderBrush.Dispose();
             BorderBrush = new SolidBrush(SystemColors.Window);
             this.Invalidate();
         }
@@ -108,13 +116,26 @@ namespace TelsaTro
         protected override void OnGotFocus(EventArgs e)
         {
             base.OnGotFocus(e);
+            BorderBrush.Dispose();
             BorderBrush = new SolidBrush(SystemColors.Highlight);
             this.Invalidate();
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+            {
+                BorderBrush.Dispose();
+                ArrowBrush.Dispose();
+                DropButtonBrush.Dispose();
+            }
+            base.Dispose(disposing);
         }
 
         protected override void OnMouseHover(EventArgs e)
         {
             base.OnMouseHover(e);
+            BorderBrush.Dispose();
             BorderBrush = new SolidBrush(SystemColors.Highlight);
             this.Invalidate();
         }

@@ -58,6 +58,12 @@ public class ControlsTests
         Assert.Equal(highlight, edge());
         other.Focus();
         Assert.Equal(window, edge());
+        // The selected item's text, which the system draws, shows inside the frame.
+        combo.DropDownStyle = ComboBoxStyle.DropDownList;
+        combo.Items.Add("Li-Ion");
+        combo.SelectedIndex = 0;
+        combo.Focus();
+        Assert.True(Enumerable.Range(4, 40).Select(x => ScreenPixel(combo, new Point(x, 10)).ToArgb()).Distinct().Count() > 1);
         form.Close();
     }
 
