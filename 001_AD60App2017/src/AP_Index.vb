@@ -86,18 +86,18 @@ Module AP_Index
         ' Example: 500 average against 2000 rated gives 25, scoring 30. A rated value of zero
         ' gives Infinity or NaN, and both reach Case Else, scoring 100.
         Dim keyValue As Double = (AVGstrom * 100) / NennC
-        ' keyValue is a Double, so fractions between the ranges, such as 30.5 or 75.2, match no
-        ' range and score 100.
+        ' keyValue is a Double: each range starts where the one before ends, so a fraction such
+        ' as 30.5 falls in the next range up.
         Select Case keyValue
             Case 0 To 30
                 Points = 30
-            Case 31 To 50
+            Case 30 To 50
                 Points = 50
-            Case 51 To 75
+            Case 50 To 75
                 Points = 70
-            Case 76 To 125
+            Case 75 To 125
                 Points = 80
-            Case 126 To 400
+            Case 125 To 400
                 Points = 90
             Case Else
                 Points = 100

@@ -116,7 +116,7 @@ Module ModulePublic
     Public Function Show_FormatZeit(ByVal Sekunden As Long) As String
         Dim ts As TimeSpan = New TimeSpan(Sekunden * TimeSpan.TicksPerSecond)
 
-        Dim HH As String = ts.Hours
+        Dim HH As String = Int(ts.TotalHours)
         Dim MM As String = ts.Minutes
         Dim SS As String = ts.Seconds
 

@@ -48,10 +48,11 @@ Partial Public Class frmMain
                 Case 3
                     Exit Sub
                 Case 1
+                    Err.Clear()
                     Save_Messung(f.FileName)
-                    ' ActionStatus becomes 4 only after a native-format save, not after a CSV
-                    ' export.
-                    ActionStatus = 4
+                    ' ActionStatus becomes 4 only after a native-format save that succeeded, not
+                    ' after a CSV export; a failed save is shown.
+                    If Err.Number = 0 Then ActionStatus = 4 Else MsgBox(Err.Description, MsgBoxStyle.Exclamation)
                 Case 2
                     Save2CSV(f.FileName)
             End Select

@@ -222,7 +222,7 @@ Partial Public Class frmMain
         Chart1.ChartAreas(1).AxisY2.MajorGrid.LineWidth = 1
 
         Chart1.ChartAreas(0).AxisY2.MajorTickMark.Enabled = True
-        Chart1.ChartAreas(0).AxisY2.MajorTickMark.LineColor = Color.Silver
+        Chart1.ChartAreas(0).AxisY2.MajorTickMark.LineColor = Farbschema.colMajorGridY2
         Chart1.ChartAreas(0).AxisY2.MajorTickMark.Interval = AutoSize
         Chart1.ChartAreas(0).AxisY2.MajorTickMark.LineWidth = 1
         Chart1.ChartAreas(0).AxisY2.MajorTickMark.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Dot

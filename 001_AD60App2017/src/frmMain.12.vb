@@ -103,7 +103,8 @@ Partial Public Class frmMain
             ' The setup dialog works on this document's settings, so it starts from the landscape
             ' and margins set in Drucken.
             pd_PrintDoc.DefaultPageSettings = PageSetupDialog1.PageSettings
-            PrintPreviewDialog1.Invalidate()
+            ' The preview's pages are drawn again with the new settings.
+            PrintPreviewDialog1.PrintPreviewControl.InvalidatePreview()
         End If
     End Sub
 

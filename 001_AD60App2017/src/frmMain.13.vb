@@ -160,10 +160,11 @@ Partial Public Class frmMain
                 'getting name from connected device
                 fmComWindow.Add_Compare_Item(True, Farbschema.series1Col, CurrentComboName, clsDat.Bat_NennU, clsDat.Bat_NennC, clsDat.Bat_NennWh, clsDat.Mess_Capacity, clsDat.Mess_Energy, clsDat.Mess_CapacityPrz, clsDat.Mess_EnergyPrz, clsDat.Mess_Time, clsDat.ID_GUID, 1, clsDat.Mess_AVGC, clsDat.Mess_AVGU)
             End If
-            ' A file whose ID_GUID is already in the list is rejected with a message and is not
-            ' added to the list.
+            ' A file whose ID_GUID is already in the list is rejected with a message, and neither
+            ' its list entry nor its curve is added.
             For items As Int16 = 0 To fmComWindow.ListView1.Items.Count - 1
                 If fmComWindow.ListView1.Items(items).SubItems(0).Text = ID_GUID Then
+                    Chart1.Series.Remove(SerCC)
                     MsgBox(getRMValue("String42"), MsgBoxStyle.Information)
                     Exit Sub
                 End If

@@ -125,6 +125,7 @@ Partial Public Class frmMain
             sPerceivedType = "text"
             sNullFile = "Nullfile"
 
+            regKey = My.Computer.Registry.ClassesRoot.CreateSubKey(".setxt")
             regKey.SetValue("", oDescription)
             regKey.SetValue(sKey_Con, sContentType)
             regKey.SetValue(sKey_Per, sPerceivedType)

@@ -38,13 +38,13 @@ Partial Public Class frmMain
         lblResult_NennWhcap.Text = getRMValue("lblResult_NennWhcap")
         lblResult_chemSyscap.Text = getRMValue("lblResult_chemSyscap")
         lblResult_Resultcap.Text = getRMValue("lblResult_Resultcap")
+        ' The stored default "1" converts to True.
+        boolRi = CBool(GetSetting(Application.ProductName, "SETUP", "chkViewRiChart", CStr(1)))
         If boolRi Then
             lblResult_APIcap.Text = getRMValue("lblResult_APIcap2")
         Else
             lblResult_APIcap.Text = getRMValue("lblResult_APIcap1")
         End If
-        ' The stored default "1" converts to True.
-        boolRi = CBool(GetSetting(Application.ProductName, "SETUP", "chkViewRiChart", CStr(1)))
         lblResult_StartUcap.Text = getRMValue("lblResult_StartUcap")
         lblResult_AVGCcap.Text = getRMValue("lblResult_AVGCcap")
 
@@ -65,12 +65,10 @@ Partial Public Class frmMain
         ' The saved value is kept as a string in Tag, with "0" when nothing was stored.
         Chart2.Tag = CStr(GetSetting(Application.ProductName, "LAST", "Chart2", "0"))
 
-        ' Exiting here also skips the window title and the command-line file below, not just the
-        ' logo.
+        ' The no-logo setting skips only the logo; the window title and the command-line file
+        ' below follow either way.
         If Int(GetSetting(Application.ProductName, "LOGO", "chkOhneLogo",
-               CStr(0))) = 1 Then Exit Sub
-
-        Load_Logo() ' Anzeige des Firmen-Logo
+               CStr(0))) <> 1 Then Load_Logo() ' Anzeige des Firmen-Logo
         Me.Text = "AD60 App V1.2." & CStr(116)
 
         If My.Application.CommandLineArgs.Count > 0 Then ' Datei als Parameter

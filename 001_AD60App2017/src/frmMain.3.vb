@@ -120,15 +120,17 @@ Partial Public Class frmMain
 
         Open_ComPortDischarge("M@00100000~")
 
-        If clsDat.Mess_Art = 1 Then
+        If clsDat.Mess_Art <> 0 Then
             TempAr = New arrProgrammAblauf
-            ' Mess_Art 1 is the step program, and TempAr holds the step at ArrayStufe.
+            ' Mess_Art 1 and 2 (per cell) are step programs, and TempAr holds the step at
+            ' ArrayStufe.
             TempAr = clsDat.ArrListStufen(ArrayStufe)
         End If
 
         ' One temp file per port and serial number, in the current directory. An older file of
-        ' that name is deleted first.
+        ' that name is deleted first, after closing the writer of a run that never reached its end.
         Dim file As String = "Temp_" + IO.Path.GetFileName(clsDat.Dev_ComPort) + "-" + clsDat.Dev_SerialNo + ".txt"
+        If writer IsNot Nothing Then writer.Dispose()
 
         If IO.File.Exists(file) Then Kill(file)
 
@@ -257,12 +259,28 @@ Partial Public Class frmMain
         'Controller --> AD60
         'Daten vom Controller zur AD60 senden
 
-        If AD60_OS > 7.19 Then
-            Recive_720()
-        Else
-            Recive_Standard()
-        End If
+        ' One pass handles one frame, so a read that brought more whole frames takes more passes.
+        Do
+            If AD60_OS > 7.19 Then
+                Recive_720()
+            Else
+                Recive_Standard()
+            End If
+        Loop While Echo Like "*M*~*"
     End Sub
+
+    ''' <summary>
+    ''' Takes the first whole frame, from "M" to the first "~", out of Echo and drops the bytes
+    ''' before its "M"; what follows stays in Echo for the next pass of myComPort2_DataReceived.
+    ''' Empty while no whole frame is there.
+    ''' </summary>
+    Private Function Take_Frame() As String
+        If Echo.IndexOf("M") > 0 Then Echo = Echo.Substring(Echo.IndexOf("M"))
+        If Not (Echo.StartsWith("M") And Echo.Contains("~")) Then Return ""
+        Dim frame As String = Echo.Substring(0, Echo.IndexOf("~") + 1)
+        Echo = Echo.Substring(frame.Length)
+        Return frame
+    End Function
 
     Private Sub Recive_720()
         'bei DATA RECEIVED, SERIAL PORT DATA RECEIVED
@@ -272,7 +290,7 @@ Partial Public Class frmMain
         If blnMess Then
 
             ' ReadExisting can return part of a frame, so data is appended to Echo and a frame is
-            ' parsed only once the buffer starts with "M" and ends with "~".
+            ' parsed only once the buffer holds an "M" and a "~" after it.
             Echo &= SerialPort1.ReadExisting().ToString
             Dim tokendex As Integer = Echo.IndexOf("$")
 
@@ -301,9 +319,8 @@ Partial Public Class frmMain
 
             End If
 
-            If Echo.StartsWith("M") And Echo.EndsWith("~") Then
-                Dim Command As String = Echo
-                Echo = String.Empty
+            Dim Command As String = Take_Frame()
+            If Command <> "" Then
 
                 Dim DataTempString As String = ""
                 ' Three-digit command code after "M@", so "M@008..." gives 8.
@@ -603,7 +620,7 @@ Partial Public Class frmMain
                         '-------------wenn Zurücksetzen Programm anders starten!
                         '--------------------------------------------------------------------------------
 
-                        If clsDat.Mess_Art = 1 Then
+                        If clsDat.Mess_Art <> 0 Then
                             Dim StromString As String = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, True)
                             SerialPort1.Write(StromString)
                             ArrayStufe += 1
@@ -639,9 +656,8 @@ Partial Public Class frmMain
 
             Echo &= SerialPort1.ReadExisting().ToString
 
-            If Echo.StartsWith("M") And Echo.EndsWith("~") Then
-                Dim Command As String = Echo
-                Echo = String.Empty
+            Dim Command As String = Take_Frame()
+            If Command <> "" Then
 
                 Dim DataTempString As String = ""
                 Dim zahl As Short = Trim(Command.Substring(2, 3))
@@ -650,19 +666,19 @@ Partial Public Class frmMain
                     Dim EofVolt As Double = Int(DataTempString) / 1000
                     clsDat.Mess_EofOffVoltage = EofVolt
                     SerialPort1.Close()
-                End If
 
-                ' Runs for every complete frame in this branch, not only code 001; only code 001
-                ' closes the port. Ratio = average A / nominal Ah, e.g. 1.0 / (2000 / 1000) = 0.5.
-                clsDat.Mess_CurrentRatio = FormatNumber(clsDat.Mess_AVGC / (clsDat.Bat_NennC / 1000), 1)
-                clsDat.Mess_API = AP_Index.Get_API(clsDat)
-                Call Set_ResultOnOff(True)
-                ' Status 6 is kept. Otherwise 3 marks a finished run that lblNew_Click offers to
-                ' save.
-                If ActionStatus <> 6 Then ActionStatus = 3
-                SetText_Status(getRMValue("String9"))
-                Call Resize_Chart1_Points_after_discharge(True)
-                Call Check_Autoarchivierung()
+                    ' Only the code 001 reply, the end voltage, gives the result; a late frame
+                    ' waits for it. Ratio = average A / nominal Ah, e.g. 1.0 / (2000 / 1000) = 0.5.
+                    clsDat.Mess_CurrentRatio = FormatNumber(clsDat.Mess_AVGC / (clsDat.Bat_NennC / 1000), 1)
+                    clsDat.Mess_API = AP_Index.Get_API(clsDat)
+                    Call Set_ResultOnOff(True)
+                    ' Status 6 is kept. Otherwise 3 marks a finished run that lblNew_Click offers to
+                    ' save.
+                    If ActionStatus <> 6 Then ActionStatus = 3
+                    SetText_Status(getRMValue("String9"))
+                    Call Resize_Chart1_Points_after_discharge(True)
+                    Call Check_Autoarchivierung()
+                End If
             End If
 
         End If

@@ -49,12 +49,8 @@ Partial Public Class frmMain
             End If
 
 
-            ' Only a complete frame is parsed, one that starts with "M" and ends with "~".
-            ' Anything else stays buffered for the next read.
-            If Echo.StartsWith("M") And Echo.EndsWith("~") Then
-
-                Dim TEMP As String = Echo
-                Echo = String.Empty
+            Dim TEMP As String = Take_Frame()
+            If TEMP <> "" Then
 
                 Dim Wert As String = ""
                 ' Characters 2 to 4 of the frame hold the message type.
@@ -293,7 +289,7 @@ Partial Public Class frmMain
                     Case 940
 
 
-                        If clsDat.Mess_Art = 1 Then
+                        If clsDat.Mess_Art <> 0 Then
 
                             Dim Stufenstring As String
                             Stufenstring = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, True)
@@ -324,10 +320,8 @@ Partial Public Class frmMain
 
             Echo &= SerialPort1.ReadExisting().ToString
 
-            If Echo.StartsWith("M") And Echo.EndsWith("~") Then
-
-                Dim TEMP As String = Echo
-                Echo = String.Empty
+            Dim TEMP As String = Take_Frame()
+            If TEMP <> "" Then
 
                 Dim Wert As String = ""
                 Dim tempArt As Short = CShort(Trim(TEMP.Substring(2, 3)))
@@ -341,23 +335,23 @@ Partial Public Class frmMain
 
                         SerialPort1.Close()
 
+                        ' The average current is divided by the nominal capacity in Ah. For
+                        ' example, 2.0 A with 2000 mAh gives 1.0. Only type 1, the end voltage,
+                        ' gives the result; a late frame waits for it.
+                        clsDat.Mess_CurrentRatio = FormatNumber(clsDat.Mess_AVGC / (clsDat.Bat_NennC / 1000), 1)
+                        clsDat.Mess_API = AP_Index.Get_API(clsDat)
+
+                        Set_ResultOnOff(True)
+
+                        ' Status 6 is left unchanged. Every other status becomes 3.
+                        If ActionStatus <> 6 Then ActionStatus = 3
+
+                        SetText_Status(getRMValue("String9"))
+                        Resize_Chart1_Points_after_discharge(True)
+
+                        Check_Autoarchivierung()
+
                 End Select
-
-                ' The average current is divided by the nominal capacity in Ah. For example, 2.0 A
-                ' with 2000 mAh gives 1.0. This runs for any complete frame in this branch, not
-                ' only type 1.
-                clsDat.Mess_CurrentRatio = FormatNumber(clsDat.Mess_AVGC / (clsDat.Bat_NennC / 1000), 1)
-                clsDat.Mess_API = AP_Index.Get_API(clsDat)
-
-                Set_ResultOnOff(True)
-
-                ' Status 6 is left unchanged. Every other status becomes 3.
-                If ActionStatus <> 6 Then ActionStatus = 3
-
-                SetText_Status(getRMValue("String9"))
-                Resize_Chart1_Points_after_discharge(True)
-
-                Check_Autoarchivierung()
 
 
             End If

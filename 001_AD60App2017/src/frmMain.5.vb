@@ -90,7 +90,7 @@ Partial Public Class frmMain
                 Case 0 To 50
                     Me.UcDisplayPanel2.text_Icon = "6"
                     Me.UcDisplayPanel2.IconFontColor = Farbschema.IcoColRunter
-                Case 51 To 70
+                Case 50 To 70
                     Me.UcDisplayPanel2.text_Icon = "4"
                     Me.UcDisplayPanel2.IconFontColor = Farbschema.IcoColMitte
                 Case Else

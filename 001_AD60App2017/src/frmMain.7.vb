@@ -402,14 +402,15 @@ Partial Public Class frmMain
         frmChange.TrackBar1.Minimum = 100
         frmChange.TrackBar1.Maximum = Int(clsDat.Discharge_MaxCurrent * 1000)
         frmChange.lblMaxC.Text = FormatNumber(clsDat.Discharge_MaxCurrent, 2) & " A"
-        ' TrackBar.Value throws if it falls outside Minimum..Maximum, so a measured current below
-        ' 0.1 A or above Discharge_MaxCurrent raises here. Int floors the value, so 1.2345 A
-        ' becomes 1234 mA.
-        frmChange.TrackBar1.Value = Int(clsDat.Mess_Current * 1000) 'von A auf mA konvertieren
+        ' TrackBar.Value throws outside Minimum..Maximum, so a measured current below 0.1 A or
+        ' above Discharge_MaxCurrent starts the slider at that end. Int floors the value, so
+        ' 1.2345 A becomes 1234 mA.
+        frmChange.TrackBar1.Value = Math.Min(Math.Max(Int(clsDat.Mess_Current * 1000), frmChange.TrackBar1.Minimum), frmChange.TrackBar1.Maximum) 'von A auf mA konvertieren
         ' This label shows the set value in mA with no unit, while lblMaxC shows amperes with two
         ' decimals.
         frmChange.lblSollA.Text = frmChange.TrackBar1.Value
         frmChange.ShowDialog()
+        frmChange.Dispose()
     End Sub
 #End Region
 

@@ -188,6 +188,9 @@ Partial Public Class frmMain
         clsDat.Mess_EofOffVoltage = MyDoc.SelectSingleNode("//Messungen/Messung/Mess_EofOffVoltage").InnerText
         clsDat.Mess_CutOffVoltage = MyDoc.SelectSingleNode("//Messungen/Messung/Mess_CutOffVoltage").InnerText
         clsDat.Mess_CurrentRatio = MyDoc.SelectSingleNode("//Messungen/Messung/Mess_CurrentRatio").InnerText
+        clsDat.ID_Lang = MyDoc.SelectSingleNode("//Messungen/Messung/lang").InnerText
+        clsDat.Mess_Art = MyDoc.SelectSingleNode("//Messungen/Messung/Mess_Art").InnerText
+        clsDat.Prog_String = Crypt(MyDoc.SelectSingleNode("//Messungen/Messung/Prog_String").InnerText, False)
 
         SetText_Ri(clsDat.Mess_Ri)
         SetText_AVGSpannung(clsDat.Mess_AVGU)

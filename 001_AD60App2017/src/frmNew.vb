@@ -164,6 +164,10 @@ Public Class frmNew
             ucS3.txtAmpere.Text = CInt(lRiStrom)
 
         Else
+            ucS3.rdb_05C.Enabled = True
+            ucS3.rdb_1C.Enabled = True
+            ucS3.rdb_2C.Enabled = True
+            ucS3.rdb_Max.Enabled = True
 
             ucS3.rdb_05C.Checked = True
 

@@ -141,10 +141,10 @@ Public Class ucStep2
                                         If r.NodeType = XmlNodeType.Element AndAlso r.Name = "Discharge_Current" Then
                                             Discharge_A = CDbl(r.ReadElementString)
                                         Else
-                                            If r.NodeType = XmlNodeType.Element AndAlso r.Name = "Discharge_CutOfU " Then
+                                            If r.NodeType = XmlNodeType.Element AndAlso r.Name = "Discharge_CutOfU" Then
                                                 DCutOfu = CDbl(r.ReadElementString)
                                             Else
-                                                If r.NodeType = XmlNodeType.Element AndAlso r.Name = "GUID " Then
+                                                If r.NodeType = XmlNodeType.Element AndAlso r.Name = "GUID" Then
                                                     GUID = r.ReadElementString
                                                 Else
                                                     r.Read()
@@ -597,6 +597,7 @@ Public Class ucStep2
             Me.lblShowFavorits.Tag = 0
             Me.lblShowFavorits.Text = CStr(getRMValue("String48"))
             Me.fN.myFavGUID = ""
+            Me.ListView1.Tag = ""
         End If
     End Sub
 

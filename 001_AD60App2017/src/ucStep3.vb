@@ -527,9 +527,10 @@ Public Class ucStep3
             ds2.ReadXml(wp)
             bs.DataSource = ds2.Tables(0)
             DataGridView1.DataSource = bs
-            ' Totals are computed before the first row is removed, so they include that row.
-            Call Berechne_GesamtWerte()
+            ' Totals are computed after the first row is removed, so they count only the stages
+            ' the grid shows.
             If Not chkStandard.Checked Then bs.RemoveAt(0)
+            Call Berechne_GesamtWerte()
 
 
         End If
@@ -557,10 +558,10 @@ Public Class ucStep3
 
     End Sub
     Private Function Show_Zeit(ByVal Sekunden As Long) As String
-        ' There are 10,000,000 ticks per second. ts.Hours is the hour within a day, so 90061 s
-        ' shows as 01:01:01.
+        ' There are 10,000,000 ticks per second. The hours run on past a day, so 90061 s shows
+        ' as 25:01:01.
         Dim ts As New TimeSpan(Sekunden * 10000000)
-        Dim strH As String = ts.Hours
+        Dim strH As String = Int(ts.TotalHours)
         Dim strM As String = ts.Minutes
         Dim strS As String = ts.Seconds
         Return (strH.PadLeft(2, "0") & ":" & strM.PadLeft(2, "0") & ":" & strS.PadLeft(2, "0"))
@@ -573,8 +574,9 @@ Public Class ucStep3
         objfile.Filter = "XML|*.xml|schema|*.sc"
         objfile.ShowDialog()
 
-        ' A cancelled dialog leaves FileName empty, and nothing is written.
-        If objfile.FileName <> "" Then
+        ' A cancelled dialog leaves FileName empty, and nothing is written; nor is it without a
+        ' step table, when no step file was there to load.
+        If objfile.FileName <> "" And ds2 IsNot Nothing Then
 
             ds2.WriteXml(objfile.FileName)
 

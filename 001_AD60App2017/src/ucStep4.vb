@@ -159,7 +159,7 @@ Public Class ucStep4
             ' The input is in mA, so the device maximum is scaled by 1000. Anything above it is
             ' clamped to that maximum.
             If Int(tmp) > fN.frmM.clsDat.Dev_MaxCurrent * 1000 Then
-                Dim con As Object = fN.frmM.clsDat.Dev_MaxCurrent * 1000
+                Dim con As String = fN.frmM.clsDat.Dev_MaxCurrent * 1000
                 txtRi.Text = con
                 lblRiCurrent.Text = txtRi.Text & " mA"
                 ' The Ri current is stored as a five-digit zero-padded string, so 250 becomes
@@ -205,6 +205,7 @@ Public Class ucStep4
         ' included.
         F.txtFavName.Text = lblNennU.Text & "/" & lblNennC.Text & " " & lblChemSys.Text & " » " & lblCurrent.Text & " ➥ " & lblCutOf.Text
         F.ShowDialog()
+        F.Dispose()
 
     End Sub
 

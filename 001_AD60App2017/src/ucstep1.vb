@@ -153,6 +153,7 @@ Public Class ucStep1
         Try
             Cursor = Cursors.WaitCursor
             isConnected = False
+            Echo = ""
             ResetFields()
             ProgressBar1.Value = 0
 
@@ -254,9 +255,9 @@ Public Class ucStep1
                 SetText_OS(Os)
                 Os = Replace(Os, "V", "")
                 Os = Replace(Os, " ", "")
-                ' Turning the dot into a comma lets the version parse where a comma is the decimal
-                ' separator. A non-numeric version leaves OsD at 0 and takes the older path.
-                Os = Replace(Os, ".", ",")
+                ' Turning the dot into the culture's decimal separator lets the version parse in
+                ' any culture. A non-numeric version leaves OsD at 0 and takes the older path.
+                Os = Replace(Os, ".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                 Dim OsD As Double = 0
                 If IsNumeric(Os) Then OsD = CDbl(Os)
 
@@ -420,7 +421,7 @@ Public Class ucStep1
             Dim s As String = Replace(text, "B", "")
             s = Replace(s, "A", "")
             s = Replace(s, "V", "")
-            s = Replace(s, ".", ",")
+            s = Replace(s, ".", Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             s = Replace(s, "C", "")
 
 

@@ -9,7 +9,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Public Class ChartTests
 
     ' Rows are mA;V;seconds;mAh;Wh;avgV;temp;Ri, as a run writes them.
-    Private Function WriteAd60() As String
+    Friend Shared Function WriteAd60(Optional id As String = "1") As String
         Dim given As New Dictionary(Of String, String) From {
             {"Cell_CutOfU", "3.0"}, {"Cell_ChargeU", "4.2"}, {"Cell_Seriell", "3"}, {"Mess_Time", "3"},
             {"Mess_Sektor1Count", "30"}, {"Mess_Sektor2Count", "50"}, {"Mess_Sektor3Count", "20"}, {"Mess_Sektor4Count", "20"},
@@ -19,11 +19,12 @@ Public Class ChartTests
             "Discharge_MaxCurrent Discharge_StartTime Discharge_Time Mess_API Mess_AVGC Mess_AVGU Mess_Capacity " &
             "Mess_CapacityPrz Mess_Current Mess_Ri Mess_EnergyPrz Mess_Energy Mess_RiCurrent Mess_RiDropU Mess_RiTime " &
             "Mess_Sektor1U Mess_Sektor2U Mess_Sektor3U Mess_Sektor4U Mess_StartU Mess_Voltage Opt_AkkuName Opt_ArtNr " &
-            "Opt_Hersteller Opt_Infos Opt_Kunde Opt_Projekt Opt_RefNr Opt_Tester Mess_EofOffVoltage Mess_CutOffVoltage Mess_CurrentRatio"
+            "Opt_Hersteller Opt_Infos Opt_Kunde Opt_Projekt Opt_RefNr Opt_Tester Mess_EofOffVoltage Mess_CutOffVoltage Mess_CurrentRatio Mess_Art Prog_String"
         Dim m As New XElement("Messung")
         For Each n In names.Split(" "c).Concat(given.Keys)
             m.Add(New XElement(n, If(given.ContainsKey(n), given(n), "1")))
         Next
+        m.Element("ID_GUID").Value = id
         Dim file = Path.GetTempFileName()
         Call New XElement("Messungen", m).Save(file)
         Return file

@@ -27,17 +27,50 @@ Public Class DeviceTests
         Assert.Equal("12.60 V", s.lblBattVoltage.Text)
         Assert.Equal(12S, m.clsDat.Dev_MaxCurrent)
         Assert.Equal(150S, m.clsDat.Dev_MaxWatt)
-        Assert.True(AD60_OS > 7.19)
+        Assert.Equal(7.47, AD60_OS)
     End Sub
 
+    ' The device end of a port from Device, for a test that answers in the device's place.
+    Private Function Answer(port As String) As Action(Of String)
+        Dim dev As New FileStream(port & "-dev", FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        Return Sub(reply As String)
+                   Dim b As Byte() = Text.Encoding.ASCII.GetBytes(reply)
+                   dev.Write(b, 0, b.Length)
+                   dev.Flush()
+               End Sub
+    End Function
+
     <Fact>
-    Public Sub J2_NoAnswer_ShowsR()
+    Public Sub J2_NoAnswer_ShowsR_NextTestStartsAfresh()
         Dim port As String = Device("silent")
+        Dim send As Action(Of String) = Answer(port)
         Dim m As frmMain = NewMain()
         Dim s As ucStep1 = Step1(m, port)
+        ' only the start of a reply comes
+        send("M@2")
         Assert.True(Pump(Function() s.lblOk.Text = "r", 5000))
         Assert.False(s.btnNext.Enabled)
         Assert.False(s.SerialPort1.IsOpen)
+        s.btnTest.PerformClick()
+        send("?")
+        Assert.True(Pump(Function() s.lblOk.Text = "a", 5000), "the next test still held the earlier bytes")
+    End Sub
+
+    ' J9's readings as a device may deliver them: two frames in one read, a stray byte before one.
+    <Fact>
+    Public Sub J9_Readings_TwoFramesInOneRead_StrayByteBeforeAFrame()
+        Dim port As String = Device("frames")
+        Dim send As Action(Of String) = Answer(port)
+        Dim m As frmMain = Prepared(port)
+        Dim f = Function(v As Integer) CStr(v).PadLeft(7)
+        Dim reading = Function(sec As Integer) "M@008" & f(1000) & " " & f(12000) & " " & f(sec) & " " & f(0) & " " & f(25) & " " & f(298) & "~"
+        m.Start_Messung()
+        send("M@001" & f(12600) & "~")
+        Assert.True(Pump(Function() m.clsDat.Mess_StartU = 12.6, 5000), "no start voltage")
+        send(reading(0) & reading(1))
+        Assert.True(Pump(Function() m.clsDat.Mess_Time = 1, 5000), "the second frame of the read was lost")
+        send("x" & reading(2))
+        Assert.True(Pump(Function() m.clsDat.Mess_Time = 2, 5000), "the frame after the stray byte was not read")
     End Sub
 
     <Fact>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Windows.Forms.DataVisualization.Charting
 
-' Jobs J7, J8, J15 to J18, J19, J20 (report page), J22, J26, J27, J28 through the handlers the program
+' Jobs J7, J8, J15 to J18, J19, J20 (report page), J21, J22, J26, J27, J28 through the handlers the program
 ' wires to them; the settings a test touches get their earlier values back when it ends.
 Public Class JobTests
     Inherits DeviceRig
@@ -117,6 +117,8 @@ Public Class JobTests
         ' at 3 A the Ri, the voltage drop over the current, has decimals
         m.clsDat.Discharge_Current = 3 : m.clsDat.Discharge_Time = 3600
         m.clsDat.Opt_AkkuName = "cell A" : m.clsDat.Opt_Tester = "T1" : m.clsDat.ID_GUID = Guid.NewGuid().ToString()
+        ' what New and step 3 keep of a constant run
+        m.clsDat.ID_Lang = "en-US" : m.clsDat.Prog_String = "3"
         m.Start_Messung()
         Assert.True(Pump(Function() m.ActionStatus = 3, 30000), "the run did not end")
         Dim readings As String() = IO.File.ReadAllLines("Temp_saved-000001.txt")
@@ -155,6 +157,7 @@ Public Class JobTests
         Run(g1, "Save_Messung", IO.Path.Combine(dir, "run2.ad60"))
         Dim g2 As frmMain = openAs(IO.Path.Combine(dir, "run2.ad60"))
         Assert.Equal({"cell A", "T2"}, {g2.clsDat.Opt_AkkuName, g2.clsDat.Opt_Tester})
+        Assert.Equal({"en-US", "3"}, {g2.clsDat.ID_Lang, g2.clsDat.Prog_String})
         Assert.Equal(g1.clsDat.Mess_Capacity, g2.clsDat.Mess_Capacity)
         For Each c In {Function(g As frmMain) g.Series1, Function(g As frmMain) g.Series2, Function(g As frmMain) g.SeriesRi}
             Assert.Equal(Curve(c(g1)), Curve(c(g2)))
@@ -233,6 +236,38 @@ Public Class JobTests
         Assert.NotEqual(ink(good, verdictText), ink(poor, verdictText))
         Assert.NotEqual(ink(good, glyph), ink(poor, glyph))
         Assert.Equal(ink(good, ratings), ink(poor, ratings))
+    End Sub
+
+    ' J21: two runs overlaid on the opened one, the same run again rejected, then each curve
+    ' removed with Delete on its row.
+    <Fact>
+    Public Sub J21_Compare_CurvesOverlaid_DuplicateRejected_DeleteRemovesEachCurve()
+        KeepFormPositions("frmCompare")
+        Call New ChartTests().InEnglish(AddressOf Compare)
+    End Sub
+
+    Private Sub Compare(m As frmMain, file As String)
+        Dim a As String = ChartTests.WriteAd60("run-a"), b As String = ChartTests.WriteAd60("run-b")
+        Dim curves As Integer = m.Chart1.Series.Count
+        Run(m, "Load_Compare_battery", a, False)
+        Run(m, "Load_Compare_battery", b, False)
+        Dim seen As New List(Of String)
+        AnswerMessage(DialogResult.OK, seen)
+        Run(m, "Load_Compare_battery", b, False)
+        Assert.Single(seen)
+        Dim w As frmCompare = Opened(Of frmCompare)()
+        Assert.Equal({"1", "run-a", "run-b"}, w.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+        Assert.Equal(curves + 2, m.Chart1.Series.Count)
+        For Each id In {"run-a", "run-b"}
+            w.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = id).Selected = True
+            AnswerMessage(DialogResult.Yes)
+            GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(w.ListView1, {New KeyEventArgs(Keys.Delete)})
+            Assert.DoesNotContain(id, m.Chart1.Series.Select(Function(c) c.Name))
+        Next
+        Assert.Equal(curves, m.Chart1.Series.Count)
+        Assert.True(w.IsDisposed)
+        IO.File.Delete(a)
+        IO.File.Delete(b)
     End Sub
 
     <Fact>

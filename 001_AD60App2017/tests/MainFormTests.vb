@@ -8,17 +8,26 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Start_LoadsWindowWithMenuTextsAndCulture()
-        Using f As New frmMain
-            f.Show()
-            Application.DoEvents()
-            For Each l As Label In {f.lblNew, f.lblOpen, f.lblStartStop, f.lblChangeChart, f.lblChangeCurrent, f.lblChartSeries,
-                                    f.lblViewStepProgress, f.lblCompare, f.lblSave, f.lblPrint, f.lblPrintControl, f.lblSetup,
-                                    f.lblLanguange, f.lblLoadColor, f.lblEditData, f.lblLegend, f.lblDebug}
-                Assert.NotEqual("", l.Text)
-            Next
-            Assert.Equal(CultureInfo.CurrentCulture.Name, f.lblBottom_Lang.Text)
-            Assert.Equal(2, f.ComboBox1.Items.Count)
-        End Using
+        Dim app As String = GetType(frmMain).Assembly.GetCustomAttribute(Of AssemblyProductAttribute)().Product
+        Dim noLogo As String = GetSetting(app, "LOGO", "chkOhneLogo", "0")
+        ' set up without a logo: the rest of the start still runs
+        SaveSetting(app, "LOGO", "chkOhneLogo", "1")
+        Try
+            Using f As New frmMain
+                f.Show()
+                Application.DoEvents()
+                For Each l As Label In {f.lblNew, f.lblOpen, f.lblStartStop, f.lblChangeChart, f.lblChangeCurrent, f.lblChartSeries,
+                                        f.lblViewStepProgress, f.lblCompare, f.lblSave, f.lblPrint, f.lblPrintControl, f.lblSetup,
+                                        f.lblLanguange, f.lblLoadColor, f.lblEditData, f.lblLegend, f.lblDebug}
+                    Assert.NotEqual("", l.Text)
+                Next
+                Assert.Equal(CultureInfo.CurrentCulture.Name, f.lblBottom_Lang.Text)
+                Assert.Equal(2, f.ComboBox1.Items.Count)
+                Assert.StartsWith("AD60 App V", f.Text)
+            End Using
+        Finally
+            SaveSetting(app, "LOGO", "chkOhneLogo", noLogo)
+        End Try
     End Sub
 
     <Fact>

@@ -19,6 +19,8 @@ Public Class ResultTests
         Assert.Equal(31S, Get_API(Measured(250, 40, 60, 2000, 500)))
         ' Capacity and energy differ in the 81..91 band: 85 against 90
         Assert.Equal(CShort((85 + 100 + 90 + 80) / 4), Get_API(Measured(50, 85, 85, 1000, 1000)))
+        ' A current between two bands (30.5 % of 1C) scores as the band above 30 %: 50
+        Assert.Equal(CShort((100 + 100 + 100 + 50) / 4), Get_API(Measured(50, 95, 95, 2000, 610)))
     End Sub
 
     <Fact>

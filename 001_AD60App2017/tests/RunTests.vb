@@ -66,9 +66,10 @@ Public Class RunTests
 
     <Fact>
     Public Sub J13_ChangeCurrent_SendChangesTheReportedCurrent()
-        Dim m As frmMain = Started("change", Nothing, "--capacity", "1000")
+        ' from 50 mA, below the slider's 100 mA
+        Dim m As frmMain = Started("change", Sub(d) d.Discharge_Current = 0.05, "--capacity", "1000")
         Assert.True(m.lblChangeCurrent.Visible)
-        Assert.True(Pump(Function() m.clsDat.Mess_Current = 1.0, 10000), "no readings")
+        Assert.True(Pump(Function() m.clsDat.Mess_Current = 0.05, 10000), "no readings")
         WhenShown(Function(f) TypeOf f Is frmChangeCurrent,
                   Sub(f)
                       Dim c As frmChangeCurrent = f

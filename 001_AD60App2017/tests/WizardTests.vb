@@ -110,6 +110,16 @@ Public Class WizardTests
         Assert.Equal(2.5, CDbl(f.ucS3.txtAmpere.Text))
         f.ucS3.btnNext.PerformClick()
         Assert.Equal("Pack A", f.ucS3b.txtAkku.Text)
+        ' Chosen, then the list hidden: Next keeps what is entered by hand.
+        Dim byHand As frmNew = NewWizard()
+        Dim s2 As ucStep2 = AtBattery(byHand, "2000")
+        Raise(s2.lblShowFavorits, "OnClick")
+        s2.ListView1.Items(0).Focused = True
+        s2.ListView1.Items(0).Selected = True
+        Raise(s2.lblShowFavorits, "OnClick")
+        s2.btnNext.PerformClick()
+        Assert.Equal(2000, byHand.frmM.clsDat.Bat_NennC)
+        byHand.Dispose()
         ' Delete on the list removes the focused favourite from the file.
         GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(s.ListView1, {New KeyEventArgs(Keys.Delete)})
         Assert.Equal(0, s.ListView1.Items.Count)
@@ -149,6 +159,10 @@ Public Class WizardTests
         Assert.False(f.ucS3.rdb_05C.Enabled)
         Assert.True(f.ucS3.rdb_Custom.Checked)
         Assert.Equal("6", f.ucS3.txtAmpere.Text)
+        ' back in step 2 to a capacity that fits: the presets are offered again
+        f.frmM.clsDat.Bat_NennC = 2600
+        f.Load_Step3()
+        Assert.True(f.ucS3.rdb_05C.Enabled And f.ucS3.rdb_Max.Enabled)
         f.Dispose()
     End Sub
 
