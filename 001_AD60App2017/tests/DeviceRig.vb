@@ -82,17 +82,19 @@ Public MustInherit Class DeviceRig
 
     Private ended As Boolean
 
-    ' Acts, on the form's thread, on the first shown form that match picks, within 30 s and while
-    ' the test runs: a modal dialog or message box holds the code that opened it until answered.
-    Protected Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form))
+    ' Acts, on the form's thread, on the first shown forms that match picks, up to times of them,
+    ' within 30 s and while the test runs: a modal dialog or message box holds the code that opened
+    ' it until answered.
+    Protected Sub WhenShown(match As Func(Of Form, Boolean), act As Action(Of Form), Optional times As Integer = 1)
         Dim t As New Thread(Sub()
                                 Dim until As Date = Now.AddSeconds(30)
-                                Do While Not ended AndAlso Now < until
+                                Dim done As New List(Of Form)
+                                Do While Not ended AndAlso Now < until AndAlso done.Count < times
                                     Thread.Sleep(100)
                                     Dim f As Form = Nothing
                                     Try
-                                        f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso match(x))
-                                        If f IsNot Nothing Then f.Invoke(act, f) : Return
+                                        f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) Not ended AndAlso x.Visible AndAlso match(x) AndAlso Not done.Contains(x))
+                                        If f IsNot Nothing Then f.Invoke(act, f) : done.Add(f)
                                     Catch ex As Exception
                                         ' the forms changed while listed: look again; act failed: the test's asserts tell
                                         If f IsNot Nothing Then Return
@@ -102,12 +104,12 @@ Public MustInherit Class DeviceRig
         t.Start()
     End Sub
 
-    Protected Sub AnswerMessage(result As DialogResult, Optional seen As List(Of String) = Nothing)
+    Protected Sub AnswerMessage(result As DialogResult, Optional seen As List(Of String) = Nothing, Optional times As Integer = 1)
         WhenShown(Function(f) f.GetType().Name = "MessageBoxForm",
                   Sub(f)
                       If seen IsNot Nothing Then seen.Add(f.Text)
                       f.DialogResult = result
-                  End Sub)
+                  End Sub, times)
     End Sub
 
     Protected Sub Click(c As Control)

@@ -258,13 +258,16 @@ Public Class JobTests
         Dim w As frmCompare = Opened(Of frmCompare)()
         Assert.Equal({"1", "run-a", "run-b"}, w.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
         Assert.Equal(curves + 2, m.Chart1.Series.Count)
+        ' each delete asks once; a third message would be an error
+        Dim asked As New List(Of String)
+        AnswerMessage(DialogResult.Yes, asked, 3)
         For Each id In {"run-a", "run-b"}
             w.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = id).Selected = True
-            AnswerMessage(DialogResult.Yes)
             GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(w.ListView1, {New KeyEventArgs(Keys.Delete)})
             Assert.DoesNotContain(id, m.Chart1.Series.Select(Function(c) c.Name))
         Next
         Assert.Equal(curves, m.Chart1.Series.Count)
+        Assert.Equal(2, asked.Count)
         Assert.True(w.IsDisposed)
         IO.File.Delete(a)
         IO.File.Delete(b)
