@@ -47,6 +47,22 @@ Public Class DataFileTests
             host.Dispose()
             File.Delete(fav)
         End Try
+
+        ' The standard profile's file keeps every stage, its first one too.
+        Dim standard As String = Path.Combine(Application.StartupPath, "steps-standard.xml")
+        Dim was As String = GetSetting(App, "SETUP", "StandardProfile", "0")
+        SaveSetting(App, "SETUP", "StandardProfile", "1")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "step-ri0.xml"), standard, True)
+        Dim host2 As New Form, s As New ucStep3
+        host2.Controls.Add(s)
+        Try
+            host2.Show()
+            Assert.Equal({"0|0|0|0|0", "1|3600|1000|1000|3"}, Cells(s))
+        Finally
+            host2.Dispose()
+            File.Delete(standard)
+            SaveSetting(App, "SETUP", "StandardProfile", was)
+        End Try
     End Sub
 
     <Fact>

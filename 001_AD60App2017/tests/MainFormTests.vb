@@ -24,6 +24,8 @@ Public Class MainFormTests
                 Assert.Equal(CultureInfo.CurrentCulture.Name, f.lblBottom_Lang.Text)
                 Assert.Equal(2, f.ComboBox1.Items.Count)
                 Assert.StartsWith("AD60 App V", f.Text)
+                ' each value under its caption
+                Assert.Equal({f.lblCapt_StartVoltage.Left, f.lblCapt_Current.Left}, {f.lblVal_StartVoltage.Left, f.lblVal_Current.Left})
             End Using
         Finally
             SaveSetting(app, "LOGO", "chkOhneLogo", noLogo)
