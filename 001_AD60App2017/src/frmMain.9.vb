@@ -483,9 +483,11 @@ Partial Public Class frmMain
             Dim x As Int16
             x = 0
 
-            ' Source layout: 0 seconds, 1 date, 3 voltage, 5 current, 6 capacity, 8 Wh, 9 time, 10
-            ' average voltage, 11 power, 12 temperature; fields 2, 4 and 7 are dropped. Values
-            ' carry over from the previous row when a row is short.
+            ' A run's row (as Recive_720 logs it) is 1 voltage, 3 capacity, 6 battery temperature,
+            ' 8 mA, 9 reading number, 10 time stamp, 11 power, 12 device temperature, so vDate holds
+            ' the voltage, iSpannung the capacity, iCapacity the battery temperature, iWh the
+            ' current, iZeit the number and iAVGSpannung the time stamp. Values carry over from
+            ' the previous row when a row is short.
             For x = 0 To arrSubString.Length - 1
                 If x = 0 Then
                     vSekunden = arrSubString(x).ToString
@@ -506,7 +508,7 @@ Partial Public Class frmMain
                     arrSubString(x).ToString
                 ElseIf x = 8 Then
                     iWh = arrSubString(x).ToString
-                    ' Stored Wh is divided by 1000, so "1500" becomes 1.5; non-numeric text
+                    ' The mA are divided by 1000, so "1500" becomes 1.5 A; non-numeric text
                     ' becomes 0.
                     If IsNumeric(iWh) Then iWh = CDbl(iWh) / 1000 Else iWh = 0
                 ElseIf x = 9 Then

@@ -131,6 +131,9 @@ Public Class JobTests
                                Assert.Equal(readings.Length, rows.Distinct().Count())
                                Assert.Equal(readings.Length, rows.Count())
                            Next
+                           ' the open format: a reading's volts and amperes under Voltage and Current
+                           Dim first As String() = readings(0).Split(";"c)
+                           Assert.Equal({first(1), CStr(first(0) / 1000)}, IO.File.ReadAllLines(IO.Path.Combine(dir, "run.csv"))(1).Split(";"c).Skip(4).Take(2))
                        End Sub
         exported(m)
         Dim openAs = Function(file As String) As frmMain
