@@ -322,6 +322,9 @@ Partial Public Class frmMain
                 If clsDat.Opt_Infos <> "" Then TxT.AppendLine("-> " & clsDat.Opt_Infos)
                 ev.Graphics.DrawString(TxT.ToString, fontArial11, Brushes.Black, 905, 50)
         End Select
+        For Each fnt As Font In {fontArial8, fontArial9, fontArial10, fontArial11, fontArial12, fontArial13, fontArial14, fontWingDings}
+            fnt.Dispose()
+        Next
 
     End Sub
 
@@ -334,6 +337,7 @@ Partial Public Class frmMain
         Dim CRahmen1 As New Point(Position_Von_Links, Position_Von_Oben)
         Dim CRahmen2 As New Point(Länge, Position_Von_Oben)
         e.Graphics.DrawLine(CLine, CRahmen1, CRahmen2)
+        CLine.Dispose()
     End Sub
 
     ''' <summary>
@@ -345,6 +349,7 @@ Partial Public Class frmMain
         Dim CRahmen1 As New Point(Position_Von_Links, Position_Von_Oben)
         Dim CRahmen2 As New Point(Position_Von_Links, Höhe)
         e.Graphics.DrawLine(CLine, CRahmen1, CRahmen2)
+        CLine.Dispose()
     End Sub
 #End Region
 
