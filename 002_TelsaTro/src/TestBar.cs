@@ -71,7 +71,7 @@ namespace TelsaTro
             this.Resize += new EventHandler(TestBar_Resize);
             // This is the starting font size until the first Resize recomputes it from the
             // control's size.
-            this.myFontsize = (short)(0xC);
+            this.myFontsize = 12;
             this.showProzente = true;
             this.max = 100;
             this.min = 0;
@@ -254,17 +254,14 @@ namespace TelsaTro
             int height = ClientRectangle.Height;
             int width = ClientRectangle.Width;
             int drawheight = ClientRectangle.Height;
-            int range = this.Maximum - this.Minimum;
             // The fill width is proportional to Value between Minimum and Maximum; with a width of
             // 200 and a value of 70 in 0 to 100 it is 140. An equal Minimum and Maximum throws
             // DivideByZeroException here.
             int drawwidth = (this.Width * (this.Value - this.Minimum)) / (this.Maximum - this.Minimum);
-            Color bgcolor = this.BalkenBackGroundColor;
-            Color fgcolor = this.BalkenColor;
             Rectangle Backrect = new Rectangle(0, 0, width, height);
-            gr.FillRectangle(new SolidBrush(bgcolor), Backrect);
+            gr.FillRectangle(new SolidBrush(this.BalkenBackGroundColor), Backrect);
             Rectangle drawrect = new Rectangle(0, 0, drawwidth, drawheight);
-            gr.FillRectangle(new SolidBrush(fgcolor), drawrect);
+            gr.FillRectangle(new SolidBrush(this.BalkenColor), drawrect);
             if ((showProzente == true))
             {
                 int maxInt = Maximum - Minimum;
@@ -277,7 +274,7 @@ namespace TelsaTro
                 long y = (long)Math.Round((this.Height / 1.3) - myFontsize*1.5);
 
                 SolidBrush brush = new SolidBrush(this.ValueColor);
-                gr.DrawString(Convert.ToString(proz) + "%", new System.Drawing.Font("Arial", (float)this.myFontsize), brush, (float)x, (float)y);
+                gr.DrawString(Convert.ToString(proz) + "%", new System.Drawing.Font("Arial", this.myFontsize), brush, x, y);
                 gr = null;
             }
         }
@@ -299,11 +296,9 @@ namespace TelsaTro
             short vHalfBreite = (short)Math.Round((double)vBalkenBreite / 2);
             // The arc rectangle starts one stroke width in and is shrunk by one and a half
             // strokes; for 100 and 15 it is 92 wide at offset 15.
-            int MitteHalterung = (int)(CircleHighOrWidth - (short)(vBalkenBreite + vHalfBreite));
-            Color BackColor = this.BalkenBackGroundColor;
-            Color FrontColor = this.BalkenColor;
-            Pen PenBackColor = new Pen(BackColor, vBalkenBreite);
-            Rectangle r_BackColor = new Rectangle(vBalkenBreite, vBalkenBreite, MitteHalterung, MitteHalterung);
+            int ArcSize = CircleHighOrWidth - (short)(vBalkenBreite + vHalfBreite);
+            Pen PenBackColor = new Pen(this.BalkenBackGroundColor, vBalkenBreite);
+            Rectangle r_BackColor = new Rectangle(vBalkenBreite, vBalkenBreite, ArcSize, ArcSize);
             float angStart = 0f;
             float angSweep = 360f;
             gr.DrawArc(PenBackColor, r_BackColor, angStart, angSweep);
@@ -313,7 +308,7 @@ namespace TelsaTro
             // The arc sweeps clockwise from the 3 o'clock position; at 70 percent the sweep is 252
             // degrees.
             angSweep = (int)Math.Round(proz * 360 / 100.0);
-            Pen Penfrontcolor = new Pen(FrontColor, vBalkenBreite);
+            Pen Penfrontcolor = new Pen(this.BalkenColor, vBalkenBreite);
             gr.DrawArc(Penfrontcolor, r_BackColor, angStart, angSweep);
             //proz Draw
             if (showProzente == true)
@@ -353,19 +348,18 @@ namespace TelsaTro
                 short vHalfBreite = (short)Math.Round((double)vBalkenBreite / 2);
                 // The bounding square is inset by half a stroke so the thick arc stays inside the
                 // control; for width 200 and stroke 30 it is 170 square at offset 15.
-                int X2 = width - vBalkenBreite;
-                Rectangle r1 = new Rectangle(vHalfBreite, vHalfBreite, X2, X2);
+                int ArcSize = width - vBalkenBreite;
+                Rectangle r1 = new Rectangle(vHalfBreite, vHalfBreite, ArcSize, ArcSize);
                 // Starting at 180 degrees and sweeping 180 draws the upper half, left to right
                 // through the top.
                 float angStart = 180f;
                 float angSweep = 180f;
                 gr.DrawArc(pBackColor, r1, angStart, angSweep);
-                Rectangle r2 = new Rectangle(vHalfBreite, vHalfBreite, X2, X2);
-                int max = (int)(this.Maximum - this.Minimum);
-                int proz = (int)Math.Round((double)((this.val - this.Minimum) * 100) / max);
+                int maxInt = this.Maximum - this.Minimum;
+                int proz = (int)Math.Round((double)((this.val - this.Minimum) * 100) / maxInt);
                 // At 70 percent the filled part sweeps 126 of the 180 degrees.
                 angSweep = (int)Math.Round(proz * 180 / 100.0);
-                gr.DrawArc(pfrontColor, r2, angStart, angSweep);
+                gr.DrawArc(pfrontColor, r1, angStart, angSweep);
                 if (showProzente == true)
                 {
                     long x = (long)Math.Round(((this.Width / 2.0) - myFontsize*1.25));
