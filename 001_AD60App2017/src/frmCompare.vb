@@ -84,7 +84,7 @@ Public Class frmCompare
                 End If
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 End Class

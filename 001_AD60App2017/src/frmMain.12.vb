@@ -14,7 +14,7 @@ Partial Public Class frmMain
         Drucken()
     End Sub
 
-    Private Sub Drucken2()
+    Private Sub Drucken_OhneVorschau()
         PrintDialog1.Document = pd_PrintDoc
         PrintDialog1.PrinterSettings = pd_PrintDoc.PrinterSettings
         PrintDialog1.AllowSomePages = True
@@ -117,42 +117,41 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub pd_PrintPage(sender As Object, ev As PrintPageEventArgs)
-        Dim xl_Str, xl_Str1, xl_Str2, xl_Str3, xl_Str4, xl_Str5, xl_Str6, xl_Str7, xl_Str8, xl_Str9 As String
+        Dim xl_StrStartZeit, xl_StrNennC, xl_StrNennWh, xl_StrKapazität, xl_StrEnergie, xl_StrMessZeit, xl_StrAVGU, xl_StrChemie, xl_StrNennU As String
         Dim Wert As String
 
         'Zurücksetzen dieser Variablen
-        xl_Str = ""
-        xl_Str1 = clsDat.Discharge_StartTime
-        xl_Str2 = clsDat.Bat_NennC & " mAh (100%)"
-        xl_Str3 = clsDat.Bat_NennWh & " Wh (100%)"
-        xl_Str4 = clsDat.Mess_Capacity & " mAh (" & clsDat.Mess_CapacityPrz & "%)"
+        xl_StrStartZeit = clsDat.Discharge_StartTime
+        xl_StrNennC = clsDat.Bat_NennC & " mAh (100%)"
+        xl_StrNennWh = clsDat.Bat_NennWh & " Wh (100%)"
+        xl_StrKapazität = clsDat.Mess_Capacity & " mAh (" & clsDat.Mess_CapacityPrz & "%)"
         ' FormatNumber follows the current culture, so 12.345 prints as "12.35" or "12,35"
         ' depending on regional settings.
-        xl_Str5 = FormatNumber(clsDat.Mess_Energy, 2) & " Wh" & " (" & clsDat.Mess_EnergyPrz & "%)"
-        xl_Str6 = clsDat.Mess_Time
-        xl_Str7 = "Ø " & FormatNumber(clsDat.Mess_AVGU, 2) & " V"
-        xl_Str8 = clsDat.Bat_Chemistry
-        xl_Str9 = clsDat.Bat_NennU
+        xl_StrEnergie = FormatNumber(clsDat.Mess_Energy, 2) & " Wh" & " (" & clsDat.Mess_EnergyPrz & "%)"
+        xl_StrMessZeit = clsDat.Mess_Time
+        xl_StrAVGU = "Ø " & FormatNumber(clsDat.Mess_AVGU, 2) & " V"
+        xl_StrChemie = clsDat.Bat_Chemistry
+        xl_StrNennU = clsDat.Bat_NennU
 
         'Szene Panel 0
         Wert = clsDat.Discharge_CutOfU
-        Dim xl_StrX As String = "APi  " & clsDat.Mess_API
+        Dim xl_StrAPI As String = "APi  " & clsDat.Mess_API
         ' Full-charge voltage is the per-cell value times the cells in series. For example, 4.2 ×
         ' 3 prints "12.60 V".
-        Dim xl_StrY As String = FormatNumber(clsDat.Cell_ChargeU * clsDat.Cell_Seriell, 2) & " V"
+        Dim xl_StrLadeU As String = FormatNumber(clsDat.Cell_ChargeU * clsDat.Cell_Seriell, 2) & " V"
 
         'Start Voltage
-        Dim xl_StrZ As String = FormatNumber(clsDat.Mess_StartU, 2) & " V"
+        Dim xl_StrStartU As String = FormatNumber(clsDat.Mess_StartU, 2) & " V"
         Dim xl_StrDevName As String = clsDat.Dev_Name
 
         'Schriftdefinition
-        Dim fontArial8 As New System.Drawing.Font("Arial", 10)
-        Dim fontArial9 As New System.Drawing.Font("Arial", 10, FontStyle.Bold)
-        Dim fontArial12 As New System.Drawing.Font("Arial", 12, FontStyle.Bold)
-        Dim fontArial10 As New System.Drawing.Font("Arial", 8)
-        Dim fontArial11 As New System.Drawing.Font("Arial", 8)
-        Dim fontArial13 As New System.Drawing.Font("Arial", 9, FontStyle.Bold)
-        Dim fontArial14 As New System.Drawing.Font("Arial", 8, FontStyle.Bold)
+        Dim fontArial10 As New System.Drawing.Font("Arial", 10)
+        Dim fontArial10Bold As New System.Drawing.Font("Arial", 10, FontStyle.Bold)
+        Dim fontArial12Bold As New System.Drawing.Font("Arial", 12, FontStyle.Bold)
+        Dim fontArial8 As New System.Drawing.Font("Arial", 8)
+        Dim fontArial8Info As New System.Drawing.Font("Arial", 8)
+        Dim fontArial9Bold As New System.Drawing.Font("Arial", 9, FontStyle.Bold)
+        Dim fontArial8Bold As New System.Drawing.Font("Arial", 8, FontStyle.Bold)
         Dim fontWingDings As New System.Drawing.Font("Wingdings", 38)
 
         'Chart define
@@ -161,8 +160,8 @@ Partial Public Class frmMain
         If Chart1.Visible Then Chartdraw = Chart1 Else Chartdraw = Chart2
 
         'Überschrift
-        ev.Graphics.DrawString(lblStatus.Text, fontArial9, Brushes.Black, 160, 20)
-        ev.Graphics.DrawString(xl_Str1, fontArial11, Brushes.DarkGray, 995, 24)
+        ev.Graphics.DrawString(lblStatus.Text, fontArial10Bold, Brushes.Black, 160, 20)
+        ev.Graphics.DrawString(xl_StrStartZeit, fontArial8Info, Brushes.DarkGray, 995, 24)
 
         'Chart
         Dim Koord_HorVert As Integer = 20
@@ -183,7 +182,7 @@ Partial Public Class frmMain
 
         'Erste Zeile
         DrawLinePoint_Vert(ev, Color.Black, 1, 10, 150, 150) 'rechts von Aktiv
-        ev.Graphics.DrawString(getRMValue("lblResult_Resultcap"), fontArial10, Brushes.Black, 27, 25)
+        ev.Graphics.DrawString(getRMValue("lblResult_Resultcap"), fontArial8, Brushes.Black, 27, 25)
 
         ' Converting to Short rounds a fractional percentage, so 70.4 lands in 51 To 70 and 70.6
         ' in Case Else. Negative values also fall to Case Else, and values above 32767 throw.
@@ -202,21 +201,22 @@ Partial Public Class frmMain
         'Zentriert Outputfeld mit Objekt und Text
         Dim OK_Outputfeld_Ueberschrift As String = Get_Result(clsDat.Mess_EnergyPrz)
         Dim Box_Überschrift As New Rectangle(5, 47, 150, 150)
-        Dim size As SizeF = ev.Graphics.MeasureString(OK_Outputfeld_Ueberschrift, fontArial12)
+        Dim size As SizeF = ev.Graphics.MeasureString(OK_Outputfeld_Ueberschrift, fontArial12Bold)
 
         ' The box is sized to the measured text height, and the text is centred across x 5..155,
         ' the left verdict column.
         Box_Überschrift.Height = size.Height
         Dim format As New StringFormat()
         format.Alignment = StringAlignment.Center
-        ev.Graphics.DrawString(OK_Outputfeld_Ueberschrift, fontArial12, Brushes.Black, Box_Überschrift, format)
-        Dim OK_Ergebnisfeld_Ueberschrift As String = xl_Str
+        ev.Graphics.DrawString(OK_Outputfeld_Ueberschrift, fontArial12Bold, Brushes.Black, Box_Überschrift, format)
+        Dim OK_Ergebnisfeld_Ueberschrift As String = ""
+
         Box_Überschrift = New Rectangle(5, 125, 150, 133)
-        size = ev.Graphics.MeasureString(OK_Ergebnisfeld_Ueberschrift, fontArial9)
+        size = ev.Graphics.MeasureString(OK_Ergebnisfeld_Ueberschrift, fontArial10Bold)
         Box_Überschrift.Height = size.Height
         format = New StringFormat()
         format.Alignment = StringAlignment.Center
-        ev.Graphics.DrawString(xl_StrX, fontArial9, Brushes.Black, Box_Überschrift, format)
+        ev.Graphics.DrawString(xl_StrAPI, fontArial10Bold, Brushes.Black, Box_Überschrift, format)
 
         'Anzeige links + rechts
         DrawLinePoint_Hor(ev, Color.Black, 1, 45, 1110, 150) 'Unterkante Aktiv 
@@ -226,57 +226,57 @@ Partial Public Class frmMain
         DrawLinePoint_Hor(ev, Color.Black, 1, 107, 900, 150) 'Unterkante Aktiv 
         DrawLinePoint_Hor(ev, Color.Black, 1, 127, 900, 150) 'Unterkante Aktiv 
 
-        ev.Graphics.DrawString(getRMValue("UcDisplayPanel2"), fontArial10, Brushes.Black, 155, 70)
-        ev.Graphics.DrawString(getRMValue("UcDisplayPanel1"), fontArial10, Brushes.Black, 155, 91)
-        ev.Graphics.DrawString(getRMValue("lblResult_NennUcap"), fontArial10, Brushes.Black, 155, 112)
-        ev.Graphics.DrawString(getRMValue("lblResult_chemSyscap"), fontArial10, Brushes.Black, 155, 133)
+        ev.Graphics.DrawString(getRMValue("UcDisplayPanel2"), fontArial8, Brushes.Black, 155, 70)
+        ev.Graphics.DrawString(getRMValue("UcDisplayPanel1"), fontArial8, Brushes.Black, 155, 91)
+        ev.Graphics.DrawString(getRMValue("lblResult_NennUcap"), fontArial8, Brushes.Black, 155, 112)
+        ev.Graphics.DrawString(getRMValue("lblResult_chemSyscap"), fontArial8, Brushes.Black, 155, 133)
 
         DrawLinePoint_Vert(ev, Color.Black, 1, 150, 45, 260) 'rechts von Aktiv
-        ev.Graphics.DrawString(getRMValue("String35"), fontArial14, Brushes.Black, 265, 49)
-        ev.Graphics.DrawString(xl_Str3, fontArial10, Brushes.Black, 265, 70)
-        ev.Graphics.DrawString(xl_Str2, fontArial10, Brushes.Black, 265, 91)
-        ev.Graphics.DrawString(FormatNumber(clsDat.Bat_NennU, 2) & " V", fontArial10, Brushes.Black, 265, 112)
-        ev.Graphics.DrawString(Get_ChemSysName(clsDat.Bat_Chemistry), fontArial10, Brushes.Black, 265, 133)
+        ev.Graphics.DrawString(getRMValue("String35"), fontArial8Bold, Brushes.Black, 265, 49)
+        ev.Graphics.DrawString(xl_StrNennWh, fontArial8, Brushes.Black, 265, 70)
+        ev.Graphics.DrawString(xl_StrNennC, fontArial8, Brushes.Black, 265, 91)
+        ev.Graphics.DrawString(FormatNumber(clsDat.Bat_NennU, 2) & " V", fontArial8, Brushes.Black, 265, 112)
+        ev.Graphics.DrawString(Get_ChemSysName(clsDat.Bat_Chemistry), fontArial8, Brushes.Black, 265, 133)
 
         '-------------------------------------------------------------------
         'Spalte 1
         DrawLinePoint_Vert(ev, Color.Black, 1, 150, 45, 370) 'rechts von Aktiv
-        ev.Graphics.DrawString(getRMValue("String36"), fontArial14, Brushes.Black, 375, 49)
-        ev.Graphics.DrawString(xl_Str5, fontArial10, Brushes.Black, 375, 70)
-        ev.Graphics.DrawString(xl_Str4, fontArial10, Brushes.Black, 375, 91)
-        ev.Graphics.DrawString(xl_Str7, fontArial10, Brushes.Black, 375, 112)
+        ev.Graphics.DrawString(getRMValue("String36"), fontArial8Bold, Brushes.Black, 375, 49)
+        ev.Graphics.DrawString(xl_StrEnergie, fontArial8, Brushes.Black, 375, 70)
+        ev.Graphics.DrawString(xl_StrKapazität, fontArial8, Brushes.Black, 375, 91)
+        ev.Graphics.DrawString(xl_StrAVGU, fontArial8, Brushes.Black, 375, 112)
 
         '-------------------------------------------------------------------
         'Spalte 2
         DrawLinePoint_Vert(ev, Color.Black, 1, 150, 45, 490) 'rechts von Aktiv
-        ev.Graphics.DrawString(getRMValue("UcDisplayPanel3"), fontArial14, Brushes.Black, 495, 49)
-        ev.Graphics.DrawString(xl_Str6 & " sec.", fontArial10, Brushes.Black, 495, 70)
-        ev.Graphics.DrawString("Ri: " & clsDat.Mess_Ri & " mOhm", fontArial10, Brushes.Black, 495, 91)
-        ev.Graphics.DrawString(getRMValue("lblResult_AVGCcap") & ": " & FormatNumber(clsDat.Mess_AVGC, 2) & " A", fontArial10, Brushes.Black, 495, 112)
-        ev.Graphics.DrawString(getRMValue("String37") & ": " & clsDat.Mess_CurrentRatio & " C", fontArial10, Brushes.Black, 495, 133)
+        ev.Graphics.DrawString(getRMValue("UcDisplayPanel3"), fontArial8Bold, Brushes.Black, 495, 49)
+        ev.Graphics.DrawString(xl_StrMessZeit & " sec.", fontArial8, Brushes.Black, 495, 70)
+        ev.Graphics.DrawString("Ri: " & clsDat.Mess_Ri & " mOhm", fontArial8, Brushes.Black, 495, 91)
+        ev.Graphics.DrawString(getRMValue("lblResult_AVGCcap") & ": " & FormatNumber(clsDat.Mess_AVGC, 2) & " A", fontArial8, Brushes.Black, 495, 112)
+        ev.Graphics.DrawString(getRMValue("String37") & ": " & clsDat.Mess_CurrentRatio & " C", fontArial8, Brushes.Black, 495, 133)
 
         '-------------------------------------------------------------------
         'Spalte 3
         DrawLinePoint_Vert(ev, Color.Black, 1, 150, 45, 660) 'rechts von Säule 2
-        ev.Graphics.DrawString(getRMValue("String38"), fontArial10, Brushes.Black, 665, 49)
+        ev.Graphics.DrawString(getRMValue("String38"), fontArial8, Brushes.Black, 665, 49)
 
-        ev.Graphics.DrawString(xl_StrY, fontArial10, Brushes.Black, 830, 49)
+        ev.Graphics.DrawString(xl_StrLadeU, fontArial8, Brushes.Black, 830, 49)
 
-        ev.Graphics.DrawString(getRMValue("lblResult_StartUcap"), fontArial10, Brushes.Black, 665, 70)
-        ev.Graphics.DrawString(FormatNumber(clsDat.Mess_StartU, 2) & " V", fontArial10, Brushes.Black, 830, 70)
+        ev.Graphics.DrawString(getRMValue("lblResult_StartUcap"), fontArial8, Brushes.Black, 665, 70)
+        ev.Graphics.DrawString(FormatNumber(clsDat.Mess_StartU, 2) & " V", fontArial8, Brushes.Black, 830, 70)
 
-        ev.Graphics.DrawString(getRMValue("String41"), fontArial10, Brushes.Black, 665, 91)
+        ev.Graphics.DrawString(getRMValue("String41"), fontArial8, Brushes.Black, 665, 91)
         ' Per-cell cut-off times the cells in series. For example, 3.0 × 3 prints "9.00 V".
-        ev.Graphics.DrawString(FormatNumber(clsDat.Cell_CutOfU * clsDat.Cell_Seriell, 2) & " V", fontArial10, Brushes.Black, 830, 91)
+        ev.Graphics.DrawString(FormatNumber(clsDat.Cell_CutOfU * clsDat.Cell_Seriell, 2) & " V", fontArial8, Brushes.Black, 830, 91)
 
-        ev.Graphics.DrawString(getRMValue("String40"), fontArial10, Brushes.Black, 665, 110)
-        ev.Graphics.DrawString(FormatNumber(clsDat.Mess_CutOffVoltage, 2) & " V", fontArial10, Brushes.Black, 830, 110)
+        ev.Graphics.DrawString(getRMValue("String40"), fontArial8, Brushes.Black, 665, 110)
+        ev.Graphics.DrawString(FormatNumber(clsDat.Mess_CutOffVoltage, 2) & " V", fontArial8, Brushes.Black, 830, 110)
 
-        ev.Graphics.DrawString(getRMValue("String39"), fontArial10, Brushes.Black, 665, 131)
-        ev.Graphics.DrawString(FormatNumber(clsDat.Mess_EofOffVoltage, 2) & " V", fontArial10, Brushes.Black, 830, 131)
+        ev.Graphics.DrawString(getRMValue("String39"), fontArial8, Brushes.Black, 665, 131)
+        ev.Graphics.DrawString(FormatNumber(clsDat.Mess_EofOffVoltage, 2) & " V", fontArial8, Brushes.Black, 830, 131)
 
         DrawLinePoint_Vert(ev, Color.Black, 1, 150, 45, 900) 'rechts >> LOGO
-        ev.Graphics.DrawString(xl_StrDevName, fontArial11, Brushes.Gray, 23, 777)
+        ev.Graphics.DrawString(xl_StrDevName, fontArial8Info, Brushes.Gray, 23, 777)
 
         'Anzeigeart Logo
         Dim LogoType As Short = CShort(GetSetting(Application.ProductName, "LOGO", "RadioStatus", CStr(0)))
@@ -306,7 +306,7 @@ Partial Public Class frmMain
                 Exit Select
             Case 2
                 Dim xl_AW_String As String = GetSetting(Application.ProductName, "LOGO", "Adress", "Beispiel Batterien AG" & vbCrLf & "Musterweg 1" & vbCrLf & "00000 Musterstadt")
-                ev.Graphics.DrawString(xl_AW_String, fontArial10, Brushes.Black, 907, 52)
+                ev.Graphics.DrawString(xl_AW_String, fontArial8, Brushes.Black, 907, 52)
                 Exit Select
             Case Else
                 Dim TxT As New Text.StringBuilder
@@ -320,9 +320,9 @@ Partial Public Class frmMain
                 If clsDat.Opt_Tester <> "" Then TxT.AppendLine("Inspector: " & clsDat.Opt_Tester)
                 If clsDat.Opt_Projekt <> "" Then TxT.AppendLine("Project No. " & clsDat.Opt_Projekt)
                 If clsDat.Opt_Infos <> "" Then TxT.AppendLine("-> " & clsDat.Opt_Infos)
-                ev.Graphics.DrawString(TxT.ToString, fontArial11, Brushes.Black, 905, 50)
+                ev.Graphics.DrawString(TxT.ToString, fontArial8Info, Brushes.Black, 905, 50)
         End Select
-        For Each fnt As Font In {fontArial8, fontArial9, fontArial10, fontArial11, fontArial12, fontArial13, fontArial14, fontWingDings}
+        For Each fnt As Font In {fontArial10, fontArial10Bold, fontArial8, fontArial8Info, fontArial12Bold, fontArial9Bold, fontArial8Bold, fontWingDings}
             fnt.Dispose()
         Next
 

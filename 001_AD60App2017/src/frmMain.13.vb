@@ -173,7 +173,7 @@ Partial Public Class frmMain
             ' to its curve.
             fmComWindow.Add_Compare_Item(False, rndColor, SeriesName, ActDataArrNom, ActNomC, ActNomWh, ActMessC, ActMessWh, ActMessCPrz, ActMessWhPrz, ActTime, ID_GUID, Chart1.Series.Count - 1, AvgC, AvgU)
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Information)
+            MsgBox(ex.Message, MsgBoxStyle.Information)
         End Try
 
 

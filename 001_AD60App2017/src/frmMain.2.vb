@@ -63,13 +63,14 @@ Partial Public Class frmMain
         MaxChartPoints = CShort(GetSetting(Application.ProductName, "SETUP", "MaxValues", CStr(600)))
 
         ' The saved value is kept as a string in Tag, with "0" when nothing was stored.
-        Chart2.Tag = CStr(GetSetting(Application.ProductName, "LAST", "Chart2", "0"))
+        Chart2.Tag = GetSetting(Application.ProductName, "LAST", "Chart2", "0")
+
 
         ' The no-logo setting skips only the logo; the window title and the command-line file
         ' below follow either way.
         If Int(GetSetting(Application.ProductName, "LOGO", "chkOhneLogo",
                CStr(0))) <> 1 Then Load_Logo() ' Anzeige des Firmen-Logo
-        Me.Text = "AD60 App V1.2." & CStr(116)
+        Me.Text = "AD60 App V1.2." & SW_Version
 
         If My.Application.CommandLineArgs.Count > 0 Then ' Datei als Parameter
             Dim strBezeichner As String
@@ -185,22 +186,22 @@ Partial Public Class frmMain
         ' while dragging does not pile up.
         TimerSizeChange.Enabled = True
     End Sub
-    Private Sub meinTest()
+    Private Sub Test_FrameAuswertung()
 
-        Dim strXML As String = "M@0081234567;2222222;3333333;4444444;5555555;7777777~"
+        Dim strFrame As String = "M@0081234567;2222222;3333333;4444444;5555555;7777777~"
 
-        Dim istA As Long = Trim(strXML.Substring(5, 7))
-        Dim istV As Integer = Trim(strXML.Substring(13, 7))
-        Dim istSEC As String = Trim(strXML.Substring(21, 7))
-        Dim istAH As String = Trim(strXML.Substring(29, 7))
-        Dim istDuration As String = Trim(strXML.Substring(37, 7))
+        Dim istA As Long = Trim(strFrame.Substring(5, 7))
+        Dim istV As Integer = Trim(strFrame.Substring(13, 7))
+        Dim istSEC As String = Trim(strFrame.Substring(21, 7))
+        Dim istAH As String = Trim(strFrame.Substring(29, 7))
+        Dim istTemp As String = Trim(strFrame.Substring(37, 7))
         Dim result As New StringBuilder
 
         result.Append("Volt: " & istV & " = " & istV.ToString.Length & vbNewLine)
         result.Append("Strom: " & istA & " = " & istA.ToString.Length & vbNewLine)
         result.Append("Kapazität: " & istAH & " = " & istAH.ToString.Length & vbNewLine)
         result.Append("Sekunden: " & istSEC & " = " & istSEC.Length & vbNewLine)
-        result.Append("Temperatur: " & istDuration & " = " & istDuration.Length & vbNewLine)
+        result.Append("Temperatur: " & istTemp & " = " & istTemp.Length & vbNewLine)
 
         MsgBox(result.ToString)
 

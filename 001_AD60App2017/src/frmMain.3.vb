@@ -14,9 +14,9 @@ Partial Public Class frmMain
         ' With cboArchiving 0 the user is asked first. Yes only saves and starts no new run. No
         ' and Cancel set status 7 and start a new one.
         If ActionStatus = 3 Then
-            Dim ASTARTUP As Short = GetSetting(Application.ProductName, "SETUP", "cboArchiving", 0)
+            Dim autoArchivierung As Short = GetSetting(Application.ProductName, "SETUP", "cboArchiving", 0)
 
-            If ASTARTUP = 0 Then
+            If autoArchivierung = 0 Then
                 If MessageBox.Show(getRMValue("String2"), CStr(getRMValue("String1")) & " (" & ActionStatus & ")", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                     lblSave_Click(Nothing, Nothing)
                 Else
@@ -38,10 +38,7 @@ Partial Public Class frmMain
     Private Sub Init_New_Messung()
         Dim f As New frmNew
         clsDat = New ClassData
-        Dim myID As Guid
-        myID = Guid.NewGuid
-
-        clsDat.ID_GUID = myID.ToString
+        clsDat.ID_GUID = Guid.NewGuid.ToString
         clsDat.ID_Lang = culture.Name
         lblBottom_Lang.Text = culture.Name
         ResetLabels()
@@ -229,9 +226,10 @@ Partial Public Class frmMain
             blnMess = True
 
             SerialPort1.PortName = clsDat.Dev_ComPort
-            SerialPort1.BaudRate = 19200
-            SerialPort1.ReadTimeout = 500
-            SerialPort1.WriteTimeout = 500
+            SerialPort1.BaudRate = BaudRate
+            SerialPort1.ReadTimeout = PortTimeOut
+            SerialPort1.WriteTimeout = PortTimeOut
+
 
             SerialPort1.Open()
 
@@ -241,7 +239,7 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' Errors only show a message and the caller goes on, so Start_Messung still creates
             ' the temp file when the port failed to open.
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
@@ -291,7 +289,7 @@ Partial Public Class frmMain
 
             ' ReadExisting can return part of a frame, so data is appended to Echo and a frame is
             ' parsed only once the buffer holds an "M" and a "~" after it.
-            Echo &= SerialPort1.ReadExisting().ToString
+            Echo &= SerialPort1.ReadExisting()
             Dim tokendex As Integer = Echo.IndexOf("$")
 
             ' A "$" anywhere in the buffer ends the measurement. Echo is emptied, so a frame that
@@ -407,8 +405,8 @@ Partial Public Class frmMain
                         Dim strMilliAmpere As Long = Trim(Command.Substring(5, 7))
                         publ_ist_mA = strMilliAmpere
                         Dim MilliVolt As Integer = Trim(Command.Substring(13, 7))
-                        Dim stramValue As String = Trim(Command.Substring(21, 7))
-                        publ_ad60_sec = stramValue
+                        Dim strAD60Sekunden As String = Trim(Command.Substring(21, 7))
+                        publ_ad60_sec = strAD60Sekunden
 
                         '-----------------------------------
                         Dim strTemp1 As String = Trim(Command.Substring(29, 7))
@@ -435,7 +433,7 @@ Partial Public Class frmMain
                         clsDat.Mess_Current = curr
                         sumCurrent += curr
 
-                        Dim Energy As String = FormatNumber(curr * newVolt, 2)
+                        Dim strWatt As String = FormatNumber(curr * newVolt, 2)
 
 
                         'Innenwiderstand = Dropspannung / extra mA
@@ -444,9 +442,9 @@ Partial Public Class frmMain
 
                         Dim sek As Long = 0                   'EntladeZeit
 
-                        Dim strAD60sekLastTime As Long = stramValue
-                        If IsNumeric(stramValue) Then
-                            sek = stramValue
+                        Dim strAD60sekLastTime As Long = strAD60Sekunden
+                        If IsNumeric(strAD60Sekunden) Then
+                            sek = strAD60Sekunden
                         Else
                             sek = 0
                         End If
@@ -464,7 +462,7 @@ Partial Public Class frmMain
 
                         ' Ri is taken only from frames with device time up to 4 s. Later frames
                         ' leave Mess_Ri and Mess_RiDropU unchanged.
-                        If CLng(stramValue) <= 4 Then '-----------------Innenwiderstand aus AD60
+                        If CLng(strAD60Sekunden) <= 4 Then '-----------------Innenwiderstand aus AD60
                             SetText_Ri(CStr(CLng(myRi)))
                             clsDat.Mess_Ri = CLng(myRi)
 
@@ -538,7 +536,7 @@ Partial Public Class frmMain
                         myTempStr.Append(";")
                         myTempStr.Append(Now())
                         myTempStr.Append(";")
-                        myTempStr.Append(Energy)
+                        myTempStr.Append(strWatt)
                         myTempStr.Append(";")
                         myTempStr.Append(strDeviceT)
 
@@ -654,7 +652,7 @@ Partial Public Class frmMain
         Else
             'Messung beendet, Endspannung lesen und Ergebnis berechnen
 
-            Echo &= SerialPort1.ReadExisting().ToString
+            Echo &= SerialPort1.ReadExisting()
 
             Dim Command As String = Take_Frame()
             If Command <> "" Then

@@ -20,7 +20,7 @@ Partial Public Class frmMain
 
             ' Serial data can arrive split over several reads, so Echo keeps the partial text
             ' until a whole frame is present.
-            Echo &= SerialPort1.ReadExisting().ToString
+            Echo &= SerialPort1.ReadExisting()
             ' A "$" anywhere in the buffer ends the run, even when it arrives inside a partial
             ' frame.
             Dim resIndex As Integer = Echo.IndexOf("$")
@@ -318,7 +318,7 @@ Partial Public Class frmMain
         Else
 
 
-            Echo &= SerialPort1.ReadExisting().ToString
+            Echo &= SerialPort1.ReadExisting()
 
             Dim TEMP As String = Take_Frame()
             If TEMP <> "" Then
@@ -451,13 +451,13 @@ Partial Public Class frmMain
             ' --- prüfen, ob nächste Entladestufe oder Stopp --- gesamt sekunden
 
             If clsDat.Mess_Time = TempAr.clsGesamtSekunden Then ' -- Entlademodell Stufe zu Ende
-                RemaningStepTime = 0
+                StepElapsedTime = 0
 
                 If clsDat.Mess_Art = 1 Then
                     ' ArrayStufe counts the steps already sent. Once it reaches the list count, no
                     ' steps remain.
                     If ArrayStufe >= clsDat.ArrListStufen.Count Then    ' wenn nur eine Stufe
-                        SetText_Datagridview(Int(TempAr.clsSekunden - RemaningStepTime))
+                        SetText_Datagridview(Int(TempAr.clsSekunden - StepElapsedTime))
                         Open_ComPortDischarge("M@10000000~")
                         MsgBox(getRMValue("String10"), MsgBoxStyle.Information)
                         Exit Sub
@@ -487,7 +487,7 @@ Partial Public Class frmMain
                     End If
                 ElseIf clsDat.Mess_Art = 2 Then 'Stufenentladung pro Zelle
                     If ArrayStufe >= clsDat.ArrListStufen.Count Then    ' wenn nur eine Stufe
-                        SetText_Datagridview(Int(TempAr.clsSekunden - RemaningStepTime))
+                        SetText_Datagridview(Int(TempAr.clsSekunden - StepElapsedTime))
                         Open_ComPortDischarge("M@10000000~")
                         MsgBox(getRMValue("String10"), MsgBoxStyle.Information)
                         Exit Sub
@@ -517,12 +517,12 @@ Partial Public Class frmMain
 
             End If
 
-            ' RemaningStepTime counts the readings within the current step. The grid shows
+            ' StepElapsedTime counts the readings within the current step. The grid shows
             ' clsSekunden minus this count.
-            RemaningStepTime += 1
+            StepElapsedTime += 1
             StepSumVolt += clsDat.Mess_Voltage
-            StepAvgVolt = StepSumVolt / RemaningStepTime
-            SetText_Datagridview(Int(TempAr.clsSekunden - RemaningStepTime))
+            StepAvgVolt = StepSumVolt / StepElapsedTime
+            SetText_Datagridview(Int(TempAr.clsSekunden - StepElapsedTime))
         End If
     End Sub
 

@@ -367,7 +367,7 @@ Partial Public Class frmMain
 
         Catch ex As Exception
             Me.Cursor = Cursors.Default
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
         Me.Cursor = Cursors.Default
     End Sub

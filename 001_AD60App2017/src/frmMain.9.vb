@@ -94,7 +94,7 @@ Partial Public Class frmMain
             Return convertedValue
         Catch FormatEx As System.FormatException
             Console.WriteLine("'{0}' is not in the proper format.", _
-                              value & vbCrLf & FormatEx.Message.ToString)
+                              value & vbCrLf & FormatEx.Message)
         End Try
     End Function
 

@@ -108,7 +108,7 @@ Partial Public Class frmMain
     Dim boolRi As Boolean = False
 
     Private fStepProg As frmStepProgress
-    Dim RemaningStepTime As Short = 0
+    Dim StepElapsedTime As Short = 0
     Dim writer As StreamWriter
 
     Dim frmD As frmDebug

@@ -437,7 +437,7 @@ Public Class ucStep3
                 messGesKap = messGesKap + mA / 3600
             Next
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub

@@ -52,7 +52,7 @@ Public Class ucStep1
         Try
             Process.Start("c:\windows\system32\devmgmt.msc")
         Catch ex As Exception
-            MsgBox("Error" & vbNewLine & ex.Message.ToString, MsgBoxStyle.Exclamation)
+            MsgBox("Error" & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 #End Region
@@ -168,9 +168,10 @@ Public Class ucStep1
             ' Closing first lets PortName change when an earlier probe left the port open.
             If SerialPort1.IsOpen Then SerialPort1.Close()
             SerialPort1.PortName = cboCOM.Text
-            SerialPort1.BaudRate = 19200
-            SerialPort1.ReadTimeout = 500
-            SerialPort1.WriteTimeout = 500
+            SerialPort1.BaudRate = BaudRate
+            SerialPort1.ReadTimeout = PortTimeOut
+            SerialPort1.WriteTimeout = PortTimeOut
+
             SerialPort1.Open()
 
             SerialPort1.Write("M@99900000~")
