@@ -121,11 +121,11 @@ Partial Public Class frmMain
                         clsDat.Mess_CutOffVoltage = voltage
 
                         Wert = Trim(TEMP.Substring(5, 5))
-                        Dim publ_istMa As Long = CLng(Wert)
-                        publ_ist_mA = publ_istMa
+                        Dim istMilliAmpere As Long = CLng(Wert)
+                        publ_ist_mA = istMilliAmpere
 
                         Wert = Trim(TEMP.Substring(23, 5))
-                        Dim current As Double = publ_istMa / 1000
+                        Dim current As Double = istMilliAmpere / 1000
 
                         clsDat.Mess_Current = current
                         sumCurrent += current
@@ -176,7 +176,7 @@ Partial Public Class frmMain
 
 
                         SetText_IstSpannung(tvoltage)
-                        SetText_IstStrom(publ_istMa)
+                        SetText_IstStrom(istMilliAmpere)
 
                         SetText_IstKapazität(publ_sum_mAh)
 
@@ -213,7 +213,7 @@ Partial Public Class frmMain
                         ' in check_Rampe_for_Beginn use the same order.
                         Dim sb As New StringBuilder
 
-                        sb.Append(publ_istMa)
+                        sb.Append(istMilliAmpere)
                         sb.Append(";")
                         sb.Append(FormatNumber(voltage, 2))
                         sb.Append(";")
@@ -276,9 +276,9 @@ Partial Public Class frmMain
                         ArrayStufe += 1
                         ' Cut-off voltage in mV, padded to five digits: 3.00 V becomes "3000",
                         ' then "03000".
-                        Dim tstu As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
-                        tstu = tstu.PadLeft(5, "0")
-                        Stufenstring = "M@07100001" & tstu & "~"
+                        Dim strCutOffU As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
+                        strCutOffU = strCutOffU.PadLeft(5, "0")
+                        Stufenstring = "M@07100001" & strCutOffU & "~"
                         SerialPort1.Write(Stufenstring)
 
                         clsDat.Discharge_StartTime = Now
@@ -295,9 +295,9 @@ Partial Public Class frmMain
                             Stufenstring = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, True)
                             SerialPort1.Write(Stufenstring)
                             ArrayStufe += 1
-                            Dim tstu As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
-                            tstu = tstu.PadLeft(5, "0")
-                            Stufenstring = "M@07100001" & tstu & "~"
+                            Dim strCutOffU As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
+                            strCutOffU = strCutOffU.PadLeft(5, "0")
+                            Stufenstring = "M@07100001" & strCutOffU & "~"
                             SerialPort1.Write(Stufenstring)
                         Else
 
@@ -469,9 +469,9 @@ Partial Public Class frmMain
                         Stufenstring = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, False)
                         SerialPort1.Write(Stufenstring)
 
-                        Dim tstu As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
-                        tstu = tstu.PadLeft(5, "0")
-                        Stufenstring = "M@07100001" & tstu & "~"
+                        Dim strCutOffU As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
+                        strCutOffU = strCutOffU.PadLeft(5, "0")
+                        Stufenstring = "M@07100001" & strCutOffU & "~"
                         SerialPort1.Write(Stufenstring)
 
                         clsDat.Discharge_CutOfU = FormatNumber(TempAr.clsAbschaltU, 2)
@@ -499,9 +499,9 @@ Partial Public Class frmMain
                         Stufenstring = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, False)
                         SerialPort1.Write(Stufenstring)
 
-                        Dim tstu As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
-                        tstu = tstu.PadLeft(5, "0")
-                        Stufenstring = "M@07100001" & tstu & "~"
+                        Dim strCutOffU As String = (CDbl(FormatNumber(TempAr.clsAbschaltU, 2)) * 1000)
+                        strCutOffU = strCutOffU.PadLeft(5, "0")
+                        Stufenstring = "M@07100001" & strCutOffU & "~"
                         SerialPort1.Write(Stufenstring)
 
                         clsDat.Discharge_CutOfU = FormatNumber(TempAr.clsAbschaltU, 2)
@@ -559,7 +559,8 @@ Partial Public Class frmMain
             Series1.Points.AddXY(StrSek, Convert.ToDouble(FormatNumber(volt, 1)))
             Series2.Points.AddXY(StrSek, Convert.ToDouble(FormatNumber(curr, 1)))
 
-            If boolRi = True Then SeriesRi.Points.AddXY(StrSek, Convert.ToInt64(Ri))
+            If boolRi = True Then SeriesRi.Points.AddXY(StrSek, Ri)
+
 
         End If
     End Sub

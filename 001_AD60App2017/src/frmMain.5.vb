@@ -38,10 +38,10 @@ Partial Public Class frmMain
 
             ' This is the percent of the planned discharge time, rounded by CLng. 1800 s of 3600 s
             ' gives 50. It drives the bar and the icon bands 0–50, 51–70 and above.
-            Dim sek As Long = CLng((CLng(sekZeit) * 100) / clsDat.Discharge_Time)
-            Me.TestBar_Sec.Value = sek
+            Dim przZeit As Long = CLng((CLng(sekZeit) * 100) / clsDat.Discharge_Time)
+            Me.TestBar_Sec.Value = przZeit
 
-            Select Case sek
+            Select Case przZeit
                 Case 0 To 50
                     Me.UcDisplayPanel3.text_Icon = "6"
                     Me.UcDisplayPanel3.IconFontColor = Farbschema.IcoColRunter
@@ -75,18 +75,18 @@ Partial Public Class frmMain
             Dim maxWh As Double = clsDat.Bat_NennWh
 
             ' This is the percent of rated energy. 12 Wh of 24 Wh gives 50.0%.
-            Dim Proz1 As Double = value * 100 / maxWh
+            Dim przEnergie As Double = value * 100 / maxWh
 
-            Me.UcDisplayPanel2.text_Info = FormatNumber(Proz1, 1, , , ) & "%"
+            Me.UcDisplayPanel2.text_Info = FormatNumber(przEnergie, 1, , , ) & "%"
 
             ' Int truncates, so 49.9% moves the bar to 49.
-            Me.TestBar_Wh.Value = Int(Proz1)
+            Me.TestBar_Wh.Value = Int(przEnergie)
 
             ' The result panel uses these stored values, and Get_Result grades Mess_EnergyPrz.
-            clsDat.Mess_EnergyPrz = Proz1
+            clsDat.Mess_EnergyPrz = przEnergie
             clsDat.Mess_Energy = value
 
-            Select Case Proz1
+            Select Case przEnergie
                 Case 0 To 50
                     Me.UcDisplayPanel2.text_Icon = "6"
                     Me.UcDisplayPanel2.IconFontColor = Farbschema.IcoColRunter
@@ -124,8 +124,8 @@ Partial Public Class frmMain
                 Me.UcDisplayPanel4.IconFontColor = Farbschema.IcoColRunter
                 ' This is the shortfall below rated voltage. 11.4 V at 12 V gives 100 - 95 = 5,
                 ' shown as "-5.00%  (12V)".
-                Dim bb As Double = 100 - ((value * 100) / clsDat.Bat_NennU)
-                Me.UcDisplayPanel4.text_Info = "-" & FormatNumber(bb, 2, , , ) & "%  (" & clsDat.Bat_NennU & "V)"
+                Dim przAbweichung As Double = 100 - ((value * 100) / clsDat.Bat_NennU)
+                Me.UcDisplayPanel4.text_Info = "-" & FormatNumber(przAbweichung, 2, , , ) & "%  (" & clsDat.Bat_NennU & "V)"
 
             ElseIf value = clsDat.Bat_NennU Then
 
@@ -137,8 +137,8 @@ Partial Public Class frmMain
                 Me.UcDisplayPanel4.IconFontColor = Farbschema.IcoColHoch
 
                 ' This is the excess above rated voltage. 12.6 V at 12 V gives 105 - 100 = 5.
-                Dim bb As Double = ((value * 100) / clsDat.Bat_NennU) - 100
-                Me.UcDisplayPanel4.text_Info = FormatNumber(bb, 2, , , ) & "%  (" & clsDat.Bat_NennU & "V)"
+                Dim przAbweichung As Double = ((value * 100) / clsDat.Bat_NennU) - 100
+                Me.UcDisplayPanel4.text_Info = FormatNumber(przAbweichung, 2, , , ) & "%  (" & clsDat.Bat_NennU & "V)"
             End If
 
         End If
@@ -227,7 +227,7 @@ Partial Public Class frmMain
 
         Else
             ' Step 0 shows the plain text. Any other step appends the step label and number.
-            If Int(ArrayStufe) = 0 Then
+            If ArrayStufe = 0 Then
                 Me.lblStatus.Text = text
             Else
                 Me.lblStatus.Text = text & " " & getRMValue("String11") & ": " & ArrayStufe
@@ -430,52 +430,53 @@ Partial Public Class frmMain
             'adden
             '--------------------------------------------------------------
             Dim teilAmp As Long = 0
-            Dim locWh As Double = 0
-            Dim locAmp As Double = 0
+            Dim locAmpere As Double = 0
+            Dim locVolt As Double = 0
 
             Dim Mess_Index_insert As Long = 0
             Dim Mess_Index_insert_total As Long = 0
 
-            Dim mess_ampere As String
+            Dim mess_mA As String
             Dim mess_volt As String
-            Dim mess_wh As String
-            Dim mess_time As String
-            Dim current_time As String
-            Dim alive_count As String
-            Dim devtemp As String
+            Dim mess_sek As String
+            Dim mess_mAh As String
+            Dim mess_Wh As String
+            Dim mess_AVGVolt As String
+            Dim mess_AkkuTemp As String
 
             ' The rows are joined with "#" and split again, so each ArrayList entry must be a
             ' String with no "#" in it. A "#" inside an entry turns into extra rows.
-            Dim a As String = String.Join("#", TryCast(myAL.ToArray(GetType(String)), String()))
-            Dim b As String() = a.Split("#")
+            Dim strZeilen As String = String.Join("#", TryCast(myAL.ToArray(GetType(String)), String()))
+            Dim arrZeilen As String() = strZeilen.Split("#")
             Dim zeile As Long = 0
 
-            For zeile = 0 To b.Length - 1
-                Dim c As String = b(zeile).ToString
+            For zeile = 0 To arrZeilen.Length - 1
+                Dim strZeile As String = arrZeilen(zeile)
                 Dim spalte As Short = 0
-                ' The fields are ampere, volt, wh, time, current time, alive count and device
+                ' The fields are mA, volts, seconds, mAh, Wh, average volts and battery
                 ' temperature. Columns after the seventh are ignored. The variables are declared
                 ' outside the loop, so a short row keeps the values left over from the previous
                 ' row.
-                Dim data() As String = c.Split(";")
+
+                Dim data() As String = strZeile.Split(";")
 
                 'Mess-Zeile aus Datenbank auslesen und splitten
                 '---------------------------------------------------------------------
                 For spalte = 0 To data.Length - 1
                     If spalte = 0 Then
-                        mess_ampere = data(spalte).ToString
+                        mess_mA = data(spalte)
                     ElseIf spalte = 1 Then
-                        mess_volt = data(spalte).ToString
+                        mess_volt = data(spalte)
                     ElseIf spalte = 2 Then
-                        mess_wh = data(spalte).ToString
+                        mess_sek = data(spalte)
                     ElseIf spalte = 3 Then
-                        mess_time = data(spalte).ToString
+                        mess_mAh = data(spalte)
                     ElseIf spalte = 4 Then
-                        current_time = data(spalte).ToString
+                        mess_Wh = data(spalte)
                     ElseIf spalte = 5 Then
-                        alive_count = data(spalte).ToString
+                        mess_AVGVolt = data(spalte)
                     ElseIf spalte = 6 Then
-                        devtemp = data(spalte).ToString
+                        mess_AkkuTemp = data(spalte)
                     End If
 
                 Next
@@ -487,11 +488,11 @@ Partial Public Class frmMain
                     ' Series1 gets the second field (volts) rounded to 0.1. Series2 gets the first
                     ' field floored and divided by 1000, so 2500 becomes 2.5. The X value is the
                     ' third field as text.
-                    locAmp = CDbl(mess_volt)
+                    locVolt = CDbl(mess_volt)
 
-                    locWh = Int(mess_ampere) / 1000
-                    Series1.Points.AddXY(mess_wh, Convert.ToDouble(FormatNumber(locAmp, 1, , , )))
-                    Series2.Points.AddXY(mess_wh, Convert.ToDouble(FormatNumber(locWh, 1, , , )))
+                    locAmpere = Int(mess_mA) / 1000
+                    Series1.Points.AddXY(mess_sek, Convert.ToDouble(FormatNumber(locVolt, 1, , , )))
+                    Series2.Points.AddXY(mess_sek, Convert.ToDouble(FormatNumber(locAmpere, 1, , , )))
 
                     ' Restarting the count at 0 plots the first row and then every TeilerValue-th
                     ' row, because the count becomes 1 right after. With a divisor of 5, rows 0,
@@ -510,7 +511,7 @@ Partial Public Class frmMain
             ' trailing space, so the curve reaches the end of the test.
             If Mess_Index_insert_total < clsDat.Mess_Time Then
                 Series1.Points.AddXY(clsDat.Mess_Time & " ", Convert.ToDouble(mess_volt))
-                Series2.Points.AddXY(clsDat.Mess_Time & " ", Convert.ToDouble(Int(mess_ampere) / 1000))
+                Series2.Points.AddXY(clsDat.Mess_Time & " ", Convert.ToDouble(Int(mess_mA) / 1000))
             End If
 
             Me.Cursor = Cursors.Default

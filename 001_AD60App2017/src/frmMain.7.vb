@@ -418,8 +418,8 @@ Partial Public Class frmMain
 
     Private Sub lblStartStop_Click(sender As System.Object, e As System.EventArgs) Handles lblStartStop.Click
         Dim SbStopp As DialogResult = MessageBox.Show(getRMValue("String29"), getRMValue("String30") & " (" & ActionStatus & ")", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        ' vbYes has the same numeric value as DialogResult.Yes, so the comparison works.
-        If SbStopp = vbYes Then
+        If SbStopp = DialogResult.Yes Then
+
             ' ActionStatus is changed before the stop command goes to the port.
             ActionStatus = 6
             Open_ComPortDischarge("M@10000000~")

@@ -67,17 +67,18 @@ Partial Class frmMain
 
         ' Pixel width for every axis line set below, including Y2; changing it here thickens all
         ' axes at once.
-        Dim i As Int16 = 1    ' Achsenstärke
+        Dim Achsenstärke As Int16 = 1
+
 
         Chart1.ChartAreas(0).AxisY.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(0).AxisY.LineColor = Farbschema.colAxisLine
-        Chart1.ChartAreas(0).AxisY.LineWidth = i
+        Chart1.ChartAreas(0).AxisY.LineWidth = Achsenstärke
         Chart1.ChartAreas(0).AxisY.LabelStyle.ForeColor = Farbschema.colChartValueLabels
         Chart1.ChartAreas(0).AxisY.TitleForeColor = Farbschema.series1Col
 
         Chart1.ChartAreas(1).AxisY.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(1).AxisY.LineColor = Farbschema.colAxisLine
-        Chart1.ChartAreas(1).AxisY.LineWidth = i
+        Chart1.ChartAreas(1).AxisY.LineWidth = Achsenstärke
         Chart1.ChartAreas(1).AxisY.LabelStyle.ForeColor = Farbschema.colChartValueLabels
         Chart1.ChartAreas(1).AxisY.TitleForeColor = Farbschema.series2Col
 
@@ -149,7 +150,7 @@ Partial Class frmMain
         ' X-Achse - erster Diagrammbereich
         Chart1.ChartAreas(0).AxisX.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(0).AxisX.LineColor = Farbschema.colAxisLine
-        Chart1.ChartAreas(0).AxisX.LineWidth = i
+        Chart1.ChartAreas(0).AxisX.LineWidth = Achsenstärke
         Chart1.ChartAreas(0).AxisX.LabelStyle.ForeColor = Farbschema.colChartValueLabels
         Chart1.ChartAreas(0).AxisX.TitleForeColor = Farbschema.colChartTitelCaptions
         ' An interval of 0 lets the chart choose the X label spacing itself.
@@ -158,7 +159,7 @@ Partial Class frmMain
         ' X-Achse - zweiter Diagrammbereich
         Chart1.ChartAreas(1).AxisX.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(1).AxisX.LineColor = Farbschema.colAxisLine
-        Chart1.ChartAreas(1).AxisX.LineWidth = i
+        Chart1.ChartAreas(1).AxisX.LineWidth = Achsenstärke
         Chart1.ChartAreas(1).AxisX.LabelStyle.ForeColor = Farbschema.colChartValueLabels
         Chart1.ChartAreas(1).AxisX.TitleForeColor = Farbschema.colChartTitelCaptions
         Chart1.ChartAreas(1).AxisX.Interval = 0
@@ -230,14 +231,14 @@ Partial Class frmMain
         ' Y2-Achse - erster Diagrammbereich
         Chart1.ChartAreas(0).AxisY2.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(0).AxisY2.LineColor = Farbschema.colAxisLine
-        Chart1.ChartAreas(0).AxisY2.LineWidth = i
+        Chart1.ChartAreas(0).AxisY2.LineWidth = Achsenstärke
         Chart1.ChartAreas(0).AxisY2.LabelStyle.ForeColor = Farbschema.colChartValueLabels
         Chart1.ChartAreas(0).AxisY2.TitleForeColor = Farbschema.seriesRiCol
 
         ' Y2-Achse - zweiter Diagrammbereich
         Chart1.ChartAreas(1).AxisY2.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(1).AxisY2.LineColor = Farbschema.colAxisLine
-        Chart1.ChartAreas(1).AxisY2.LineWidth = i
+        Chart1.ChartAreas(1).AxisY2.LineWidth = Achsenstärke
         Chart1.ChartAreas(1).AxisY2.LabelStyle.ForeColor = Farbschema.colChartValueLabels
         Chart1.ChartAreas(1).AxisY2.TitleForeColor = Farbschema.seriesMahCol
 

@@ -203,8 +203,8 @@ Partial Public Class frmMain
         ' about one row in five is plotted. CShort rounds to the nearest whole number, with halves
         ' going to even (2.5 becomes 2), and throws OverflowException above 32767.
         If MaxChartPoints > 0 And clsDat.Mess_Time > MaxChartPoints Then
-            Dim h = clsDat.Mess_Time / MaxChartPoints
-            intTeiler = CShort(h)
+            intTeiler = CShort(clsDat.Mess_Time / MaxChartPoints)
+
             ' Only written when thinning happens, so after a file that needs no thinning it still
             ' holds the previous file's divisor.
             TeilerFromOpenDocument = intTeiler
@@ -213,8 +213,8 @@ Partial Public Class frmMain
         Set_ResultOnOff(True)
 
         Dim Zaehler As Integer = 0
-        Dim valSpannung As Double = 0
         Dim valStrom As Double = 0
+        Dim valSpannung As Double = 0
         Dim Counter As Integer = 0
         Dim ChartZaehler As Integer = 0
         Dim arrString As String = MyDoc.SelectSingleNode("//Messungen/Messung/array").InnerText
@@ -224,8 +224,8 @@ Partial Public Class frmMain
         Dim arrData As String() = arrString.Split("#")
 
 
-        Dim iSpannung As String
         Dim iStrom As String
+        Dim iSpannung As String
         Dim iZeit As String
         Dim iRi As String
 
@@ -234,7 +234,7 @@ Partial Public Class frmMain
 
             Dim strDaten As String = arrData(i).ToString
             errSB.AppendLine(strDaten)
-            ' Field layout per row: 0 is voltage in millivolts, 1 current, 2 time, 7 Ri; fields 3
+            ' Field layout per row: 0 is current in milliamperes, 1 voltage, 2 time, 7 Ri; fields 3
             ' to 6 are read and dropped. The i-variables live outside the loop, so a row with
             ' fewer fields keeps the previous row's values.
             Dim arrSubString() As String = strDaten.Split(";")
@@ -242,9 +242,9 @@ Partial Public Class frmMain
             Dim x As Int16 = 0
             For x = 0 To arrSubString.Length - 1
                 If x = 0 Then
-                    iSpannung = arrSubString(x).ToString
-                ElseIf x = 1 Then
                     iStrom = arrSubString(x).ToString
+                ElseIf x = 1 Then
+                    iSpannung = arrSubString(x).ToString
                 ElseIf x = 2 Then
                     iZeit = arrSubString(x).ToString
                 ElseIf x = 3 Then
@@ -264,15 +264,16 @@ Partial Public Class frmMain
             ' reset to 0 and then raised to 1, so the next plot comes intTeiler rows later. With
             ' intTeiler 5, rows 0, 5, 10 and so on are drawn; with 0, every row is drawn.
             If Counter = intTeiler Or Counter = 0 Or intTeiler = 0 Then
-                valStrom = iStrom
-                ' Int truncates before scaling, so "3712.6" gives 3.712 V. The string-to-number
+                valSpannung = iSpannung
+                ' Int truncates before scaling, so "3712.6" gives 3.712 A. The string-to-number
+
                 ' conversions in this loop follow the current culture.
-                valSpannung = Int(iSpannung) / 1000
+                valStrom = Int(iStrom) / 1000
                 ' X is passed as a string, so the chart uses it as a label and spaces points
                 ' evenly by index rather than by time.
-                Series1.Points.AddXY(iZeit, System.Convert.ToDouble(valStrom))
-                Series2.Points.AddXY(iZeit, System.Convert.ToDouble(valSpannung))
-                errSB.AppendLine("Set Chart-Points: " & iZeit & " | " & valStrom & " | " & valSpannung)
+                Series1.Points.AddXY(iZeit, System.Convert.ToDouble(valSpannung))
+                Series2.Points.AddXY(iZeit, System.Convert.ToDouble(valStrom))
+                errSB.AppendLine("Set Chart-Points: " & iZeit & " | " & valSpannung & " | " & valStrom)
                 If boolRi Then
                     ' A run logs Ri with two decimals; CLng rounds it as the live chart does.
                     SeriesRi.Points.AddXY(iZeit, CLng(iRi))
@@ -288,9 +289,9 @@ Partial Public Class frmMain
         ' the end of the run undrawn, one more point is added at Mess_Time using the last row's
         ' values. The trailing space makes this label text differ from every row's time string.
         If ChartZaehler < clsDat.Mess_Time Then
-            Series1.Points.AddXY(CStr(clsDat.Mess_Time) & " ", System.Convert.ToDouble(iStrom))
-            Series2.Points.AddXY(CStr(clsDat.Mess_Time) & " ", System.Convert.ToDouble(Int(iSpannung) / 1000))
-            errSB.AppendLine("Set Last Chart-Point: " & CStr(clsDat.Mess_Time) & " | " & System.Convert.ToDouble(iStrom) & " | " & System.Convert.ToDouble(Int(iSpannung) / 1000))
+            Series1.Points.AddXY(CStr(clsDat.Mess_Time) & " ", System.Convert.ToDouble(iSpannung))
+            Series2.Points.AddXY(CStr(clsDat.Mess_Time) & " ", System.Convert.ToDouble(Int(iStrom) / 1000))
+            errSB.AppendLine("Set Last Chart-Point: " & CStr(clsDat.Mess_Time) & " | " & System.Convert.ToDouble(iSpannung) & " | " & System.Convert.ToDouble(Int(iStrom) / 1000))
             If boolRi Then
                 SeriesRi.Points.AddXY(CStr(clsDat.Mess_Time) & " ", CLng(iRi))
             End If
@@ -465,16 +466,16 @@ Partial Public Class frmMain
 
         Dim sb As StringBuilder = New StringBuilder()
         sb.AppendLine("ID;Date;DateUtc;Input Voltage;Voltage;Current;Capacity;Power;Cell 1;Cell 2;Cell 3;Cell 4;Cell 5;Cell 6;Cell 7;Cell 8;Cell 9;Cell 10;Int. Temperature;Ext. Temperature;Break;BreakName;BreakDetails;InFolder;RowDetails;SensorReconfig")
-        Dim vSekunden As String
-        Dim vDate As String
+        Dim iMilliAmpere As String
         Dim iSpannung As String
-        Dim iStrom As String
-        Dim iZeit As String
         Dim iCapacity As String
-        Dim iWh As String
         Dim iAVGSpannung As String
+        Dim iCount As String
+        Dim iAkkuTemp As String
+        Dim iStrom As String
+        Dim iDatum As String
         Dim iPower As String
-        Dim iTemp As String
+        Dim iDeviceTemp As String
         Dim i As Long = 0
         For i = 0 To arrData.Length - 1
 
@@ -483,47 +484,46 @@ Partial Public Class frmMain
             Dim x As Int16
             x = 0
 
-            ' A run's row (as Recive_720 logs it) is 1 voltage, 3 capacity, 6 battery temperature,
-            ' 8 mA, 9 reading number, 10 time stamp, 11 power, 12 device temperature, so vDate holds
-            ' the voltage, iSpannung the capacity, iCapacity the battery temperature, iWh the
-            ' current, iZeit the number and iAVGSpannung the time stamp. Values carry over from
-            ' the previous row when a row is short.
+            ' A run's row (as Recive_720 logs it) is 0 mA, 1 voltage, 3 capacity, 5 average
+            ' voltage, 6 battery temperature, 8 mA, 9 reading number, 10 time stamp, 11 power, 12
+            ' device temperature. Values carry over from the previous row when a row is short.
+
             For x = 0 To arrSubString.Length - 1
                 If x = 0 Then
-                    vSekunden = arrSubString(x).ToString
+                    iMilliAmpere = arrSubString(x).ToString
                 ElseIf x = 1 Then
-                    vDate = arrSubString(x).ToString
+                    iSpannung = arrSubString(x).ToString
                 ElseIf x = 2 Then
                     arrSubString(x).ToString
                 ElseIf x = 3 Then
-                    iSpannung = arrSubString(x).ToString
+                    iCapacity = arrSubString(x).ToString
                 ElseIf x = 4 Then
                     arrSubString(x).ToString
                 ElseIf x = 5 Then
-                    iStrom = arrSubString(x).ToString
+                    iAVGSpannung = arrSubString(x).ToString
 
                 ElseIf x = 6 Then
-                    iCapacity = arrSubString(x).ToString
+                    iAkkuTemp = arrSubString(x).ToString
                 ElseIf x = 7 Then
                     arrSubString(x).ToString
                 ElseIf x = 8 Then
-                    iWh = arrSubString(x).ToString
+                    iStrom = arrSubString(x).ToString
                     ' The mA are divided by 1000, so "1500" becomes 1.5 A; non-numeric text
                     ' becomes 0.
-                    If IsNumeric(iWh) Then iWh = CDbl(iWh) / 1000 Else iWh = 0
+                    If IsNumeric(iStrom) Then iStrom = CDbl(iStrom) / 1000 Else iStrom = 0
                 ElseIf x = 9 Then
-                    iZeit = arrSubString(x).ToString
+                    iCount = arrSubString(x).ToString
 
                 ElseIf x = 10 Then
-                    iAVGSpannung = arrSubString(x).ToString
+                    iDatum = arrSubString(x).ToString
                 ElseIf x = 11 Then
                     iPower = arrSubString(x).ToString
                 ElseIf x = 12 Then
-                    iTemp = arrSubString(x).ToString
+                    iDeviceTemp = arrSubString(x).ToString
 
                 End If
             Next
-            sb.AppendLine(iZeit & ";" & iAVGSpannung & ";;;" & vDate & ";" & iWh & ";" & iSpannung & ";" & iPower & ";;;;;;;;;;;" & iTemp & ";" & iCapacity & ";;;;;;;;")
+            sb.AppendLine(iCount & ";" & iDatum & ";;;" & iSpannung & ";" & iStrom & ";" & iCapacity & ";" & iPower & ";;;;;;;;;;;" & iDeviceTemp & ";" & iAkkuTemp & ";;;;;;;;")
         Next
         Dim txtWriter As New System.IO.StreamWriter(Datei)
         txtWriter.Write(sb.ToString())
