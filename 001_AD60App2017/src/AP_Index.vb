@@ -17,28 +17,27 @@ Module AP_Index
         ' CLng keeps the sum in Long arithmetic; adding ULong to Long directly would widen to
         ' Decimal. CShort rounds halves to even: scores 100+100+100+30 give 82.5, returned as 82.
         ' The lowest scores (1+10+10+30) give 12.75, returned as 13, so the index runs 13 to 100.
-        Dim API As Short = CShort(((CLng(Bew_Capacityprz) + Bew_ri + Bew_EnergyPrz + bew_Strom) / 4))
-        Return API
+        Return CShort(((CLng(Bew_Capacityprz) + Bew_ri + Bew_EnergyPrz + bew_Strom) / 4))
     End Function
 
     Private Function get_Ri_Points(ByVal Ri As Short) As Byte
-        Dim gb_ri As Byte = 0
+        Dim points As Byte = 0
         ' Lower resistance scores higher. Zero, negatives and anything above 300 all score 1.
         Select Case Ri
             Case 1 To 90
-                gb_ri = 100
+                points = 100
             Case 91 To 129
-                gb_ri = 70
+                points = 70
             Case 130 To 170
-                gb_ri = 50
+                points = 50
             Case 171 To 199
-                gb_ri = 30
+                points = 30
             Case 200 To 300
-                gb_ri = 10
+                points = 10
             Case Else
-                gb_ri = 1
+                points = 1
         End Select
-        Return gb_ri
+        Return points
     End Function
 
     Private Function get_Energy_Points(ByVal WsProzent As Short) As Byte

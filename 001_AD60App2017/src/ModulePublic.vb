@@ -87,7 +87,7 @@ Module ModulePublic
 
         'Fensterposition speichern
 
-        If frmAny.WindowState.ToString = "Normal" Then
+        If frmAny.WindowState = FormWindowState.Normal Then
 
             SaveSetting(Application.ProductName, "FormPositions", frmAny.Name & "_Top", frmAny.Top.ToString)
             SaveSetting(Application.ProductName, "FormPositions", frmAny.Name & "_Left", frmAny.Left.ToString)
@@ -96,7 +96,7 @@ Module ModulePublic
             SaveSetting(Application.ProductName, "FormPositions", frmAny.Name & "_WindowState", CStr(FormWindowState.Normal))
         End If
 
-        If frmAny.WindowState.ToString = "Maximized" Then
+        If frmAny.WindowState = FormWindowState.Maximized Then
             SaveSetting(Application.ProductName, "FormPositions", frmAny.Name & "_WindowState", CStr(FormWindowState.Maximized))
         End If
 

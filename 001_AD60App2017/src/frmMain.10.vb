@@ -15,10 +15,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Function Get_Result(WhPrz As Double) As String
-        Dim sw As Double = WhPrz
-
         ' Ranges include both ends; negative values and values above 89 fall to the last case.
-        Select Case sw
+        Select Case WhPrz
             Case 0 To 50
                 Get_Result = getRMValue("lblResult_Result0to50")
             Case 51 To 70
@@ -124,10 +122,10 @@ Partial Public Class frmMain
 
         Dim Sector1Perc, Sector2Perc, Sector3Perc, Sector4Perc As Short
         Dim SumSektor As Integer
-        Const eps_perc As Double = 0.1
+        Const eps_volt As Double = 0.1
 
         Chart2.Legends(0).Enabled = True
-        Chart2.Series(0).ChartType = DataVisualization.Charting.SeriesChartType.Parse(GetType(DataVisualization.Charting.SeriesChartType), "Pie", True)
+        Chart2.Series(0).ChartType = DataVisualization.Charting.SeriesChartType.Pie
 
         ' Pack voltages are per-cell values times cells in series, e.g. 3.0V × 4 = 12.0V.
         Chart2.Titles(0).Text = getRMValue("String32") & " " & FormatNumber(clsDat.Cell_CutOfU * clsDat.Cell_Seriell, 1) & "V " & getRMValue("String33") & " " & FormatNumber(clsDat.Cell_ChargeU * clsDat.Cell_Seriell, 1) & "V"
@@ -149,11 +147,11 @@ Partial Public Class frmMain
         End If
 
         Dim strLegS1 As String = Sector1Perc & "% (" & FormatNumber(clsDat.Mess_Sektor1U, 1) & "V -> " & FormatNumber(clsDat.Cell_CutOfU * clsDat.Cell_Seriell, 1) & "V)"
-        ' Adding eps_perc to the next sector's bound keeps adjacent ranges from showing the same
+        ' Adding eps_volt to the next sector's bound keeps adjacent ranges from showing the same
         ' edge voltage: a Sektor1U of 24.0 makes this range end at 24.1V.
-        Dim strLegS2 As String = Sector2Perc & "% (" & FormatNumber(clsDat.Mess_Sektor2U, 1) & "V -> " & FormatNumber(clsDat.Mess_Sektor1U + eps_perc, 1) & "V)"
-        Dim strLegS3 As String = Sector3Perc & "% (" & FormatNumber(clsDat.Mess_Sektor3U, 1) & "V -> " & FormatNumber(clsDat.Mess_Sektor2U + eps_perc, 1) & "V)"
-        Dim strLegS4 As String = Sector4Perc & "% (" & FormatNumber(clsDat.Cell_ChargeU * clsDat.Cell_Seriell, 1) & "V -> " & FormatNumber(clsDat.Mess_Sektor3U + eps_perc, 1) & "V)"
+        Dim strLegS2 As String = Sector2Perc & "% (" & FormatNumber(clsDat.Mess_Sektor2U, 1) & "V -> " & FormatNumber(clsDat.Mess_Sektor1U + eps_volt, 1) & "V)"
+        Dim strLegS3 As String = Sector3Perc & "% (" & FormatNumber(clsDat.Mess_Sektor3U, 1) & "V -> " & FormatNumber(clsDat.Mess_Sektor2U + eps_volt, 1) & "V)"
+        Dim strLegS4 As String = Sector4Perc & "% (" & FormatNumber(clsDat.Cell_ChargeU * clsDat.Cell_Seriell, 1) & "V -> " & FormatNumber(clsDat.Mess_Sektor3U + eps_volt, 1) & "V)"
 
         Dim Data_x() As Double = {Sector1Perc, Sector2Perc, Sector3Perc, Sector4Perc}
         Dim Data_y() As String = {strLegS1, strLegS2, strLegS3, strLegS4}

@@ -210,7 +210,6 @@ Partial Public Class frmMain
         format.Alignment = StringAlignment.Center
         ev.Graphics.DrawString(OK_Outputfeld_Ueberschrift, fontArial12Bold, Brushes.Black, Box_Überschrift, format)
         Dim OK_Ergebnisfeld_Ueberschrift As String = ""
-
         Box_Überschrift = New Rectangle(5, 125, 150, 133)
         size = ev.Graphics.MeasureString(OK_Ergebnisfeld_Ueberschrift, fontArial10Bold)
         Box_Überschrift.Height = size.Height

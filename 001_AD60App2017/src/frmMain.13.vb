@@ -79,20 +79,18 @@ Partial Public Class frmMain
 
 
             'Array zerlegen
-            Dim splittarray As String = ActDataArr
-
-            ' Rows are separated by '#' and fields within a row by ';'. Field 0 is the time, field
-            ' 1 the voltage and field 2 the seconds used as the X value. Any further fields are
-            ' read but not kept.
-            Dim arr_zeile() As String = splittarray.Split(Char.Parse("#"))
+            ' Rows are separated by '#' and fields within a row by ';'. Field 0 is the current in
+            ' mA, field 1 the voltage and field 2 the seconds used as the X value. Any further
+            ' fields are read but not kept.
+            Dim arr_zeile() As String = ActDataArr.Split("#"c)
 
 
             For i1 As Integer = 0 To arr_zeile.Length - 1
                 Dim i As Short = 0
 
-                Dim arr_messpunkt() As String = arr_zeile(i1).ToString().Split(Char.Parse(";"))
+                Dim arr_messpunkt() As String = arr_zeile(i1).Split(";"c)
 
-                Dim arr_value_zeit As String
+                Dim arr_value_mA As String
                 Dim arr_value_spannung As String
                 Dim arr_value_zeit_sek As String
 
@@ -102,7 +100,7 @@ Partial Public Class frmMain
 
                 For x As Short = 0 To arr_messpunkt.Length - 1
                     If x = 0 Then
-                        arr_value_zeit = arr_messpunkt(x).ToString()
+                        arr_value_mA = arr_messpunkt(x).ToString()
                     ElseIf x = 1 Then
                         arr_value_spannung = arr_messpunkt(x).ToString()
                     ElseIf x = 2 Then
@@ -126,16 +124,16 @@ Partial Public Class frmMain
                     If counter = Teiler Or counter = 0 Or Teiler = 0 Then
                         spannung = CDbl(arr_value_spannung)
 
-                        Dim Uzeit As Double = CDbl(Int(arr_value_zeit) / 1000)
-                        SerCC.Points.AddXY(arr_value_zeit_sek, Convert.ToDouble(spannung))
+                        Dim Ampere As Double = Int(arr_value_mA) / 1000
+                        SerCC.Points.AddXY(arr_value_zeit_sek, spannung)
 
                         counter = 0
                     End If
                 Else
                     spannung = CDbl(arr_value_spannung)
-                    Dim Uzeit As Double = CDbl(Int(arr_value_zeit) / 1000)
+                    Dim Ampere As Double = Int(arr_value_mA) / 1000
 
-                    SerCC.Points.AddXY(arr_value_zeit_sek, Convert.ToDouble(spannung))
+                    SerCC.Points.AddXY(arr_value_zeit_sek, spannung)
                 End If
 
                 counter = counter + 1
@@ -244,7 +242,7 @@ Partial Public Class frmMain
         If clsDat.Mess_CapacityPrz >= ab_prz Then
             Try
                 Dim PFAD_Archive As String = getRMValue("String45")
-                Dim tmpPfad As String = ""
+                Dim BasisPfad As String = ""
                 Dim ArchivePfad As String = GetSetting(Application.ProductName, "ARCHIVE", "Pfad", "")
                 Dim vollständigerPfad As String = ""
 
@@ -253,9 +251,9 @@ Partial Public Class frmMain
                 ' subfolder.
                 If Not Directory.Exists(ArchivePfad) Then
                     ArchivePfad = Application.StartupPath & "\" & PFAD_Archive
-                    tmpPfad = Application.StartupPath
+                    BasisPfad = Application.StartupPath
                 Else
-                    tmpPfad = ArchivePfad
+                    BasisPfad = ArchivePfad
                     ArchivePfad = ArchivePfad & "\" & PFAD_Archive
                 End If
 
@@ -280,7 +278,7 @@ Partial Public Class frmMain
                 Save_Messung(FilePFad)
 
                 ' Datei öffnen und einen neuen Eintrag einfügen.
-                Dim strFileINDEXName As String = tmpPfad & "\index.xml"
+                Dim strFileINDEXName As String = BasisPfad & "\index.xml"
 
                 If System.IO.File.Exists(strFileINDEXName) = True Then
                     Dim node = New XElement("Mess", "hallo")

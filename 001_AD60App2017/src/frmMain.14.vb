@@ -18,7 +18,7 @@ Partial Public Class frmMain
     ''' numeric strings or FormatNumber throws. The other fields are stored exactly as passed.
     ''' </summary>
     Private Function AddElement(ByVal ElementsCount As Long, ByVal sGUID As String, ByVal sLink As String, ByVal sBat_Chemistry As String, ByVal sBat_NennC As String, ByVal sBat_NennU As String, ByVal sDischarge_StartTime As String, ByVal sMess_API As String, ByVal sMess_AVGC As String, ByVal sMess_AVGU As String, ByVal sMess_Capacity As String, ByVal sMess_CapacityPrz As String, ByVal sMess_Energy As String, ByVal sMess_EnergyPrz As String, ByVal sMess_Ri As String, ByVal sOpt_AkkuName As String, ByVal sOpt_ArtNr As String, ByVal sOpt_Hersteller As String, ByVal sOpt_Infos As String, ByVal sOpt_Kunde As String, ByVal sOpt_Projekt As String, ByVal sOpt_RefNr As String, ByVal sOpt_Tester As String) As XElement
-        Dim child As XElement = New XElement("Mess", New XAttribute("ID", ElementsCount),
+        Return New XElement("Mess", New XAttribute("ID", ElementsCount),
                                              New XElement("ID_GUID", sGUID),
                                              New XElement("Link", sLink),
                                              New XElement("Bat_Chemistry", sBat_Chemistry),
@@ -42,7 +42,6 @@ Partial Public Class frmMain
                                              New XElement("Opt_RefNr", sOpt_RefNr),
                                              New XElement("Opt_Tester", sOpt_Tester)
                                              )
-        AddElement = child
     End Function
     ''' <summary>
     ''' Only the first character of the argument is used, so "Z:\data" is looked up as "Z:". The

@@ -65,7 +65,6 @@ Partial Public Class frmMain
         ' The saved value is kept as a string in Tag, with "0" when nothing was stored.
         Chart2.Tag = GetSetting(Application.ProductName, "LAST", "Chart2", "0")
 
-
         ' The no-logo setting skips only the logo; the window title and the command-line file
         ' below follow either way.
         If Int(GetSetting(Application.ProductName, "LOGO", "chkOhneLogo",

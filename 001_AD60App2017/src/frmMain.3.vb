@@ -230,7 +230,6 @@ Partial Public Class frmMain
             SerialPort1.ReadTimeout = PortTimeOut
             SerialPort1.WriteTimeout = PortTimeOut
 
-
             SerialPort1.Open()
 
             SerialPort1.Write(strSend)

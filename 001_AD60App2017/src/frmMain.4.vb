@@ -561,7 +561,6 @@ Partial Public Class frmMain
 
             If boolRi = True Then SeriesRi.Points.AddXY(StrSek, Ri)
 
-
         End If
     End Sub
 

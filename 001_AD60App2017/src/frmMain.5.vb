@@ -457,7 +457,6 @@ Partial Public Class frmMain
                 ' temperature. Columns after the seventh are ignored. The variables are declared
                 ' outside the loop, so a short row keeps the values left over from the previous
                 ' row.
-
                 Dim data() As String = strZeile.Split(";")
 
                 'Mess-Zeile aus Datenbank auslesen und splitten

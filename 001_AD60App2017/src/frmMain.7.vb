@@ -419,7 +419,6 @@ Partial Public Class frmMain
     Private Sub lblStartStop_Click(sender As System.Object, e As System.EventArgs) Handles lblStartStop.Click
         Dim SbStopp As DialogResult = MessageBox.Show(getRMValue("String29"), getRMValue("String30") & " (" & ActionStatus & ")", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If SbStopp = DialogResult.Yes Then
-
             ' ActionStatus is changed before the stop command goes to the port.
             ActionStatus = 6
             Open_ComPortDischarge("M@10000000~")

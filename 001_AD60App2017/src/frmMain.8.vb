@@ -69,7 +69,6 @@ Partial Class frmMain
         ' axes at once.
         Dim Achsenstärke As Int16 = 1
 
-
         Chart1.ChartAreas(0).AxisY.LineDashStyle = DataVisualization.Charting.ChartDashStyle.Solid
         Chart1.ChartAreas(0).AxisY.LineColor = Farbschema.colAxisLine
         Chart1.ChartAreas(0).AxisY.LineWidth = Achsenstärke

@@ -204,7 +204,6 @@ Partial Public Class frmMain
         ' going to even (2.5 becomes 2), and throws OverflowException above 32767.
         If MaxChartPoints > 0 And clsDat.Mess_Time > MaxChartPoints Then
             intTeiler = CShort(clsDat.Mess_Time / MaxChartPoints)
-
             ' Only written when thinning happens, so after a file that needs no thinning it still
             ' holds the previous file's divisor.
             TeilerFromOpenDocument = intTeiler
@@ -266,7 +265,6 @@ Partial Public Class frmMain
             If Counter = intTeiler Or Counter = 0 Or intTeiler = 0 Then
                 valSpannung = iSpannung
                 ' Int truncates before scaling, so "3712.6" gives 3.712 A. The string-to-number
-
                 ' conversions in this loop follow the current culture.
                 valStrom = Int(iStrom) / 1000
                 ' X is passed as a string, so the chart uses it as a label and spaces points
@@ -487,7 +485,6 @@ Partial Public Class frmMain
             ' A run's row (as Recive_720 logs it) is 0 mA, 1 voltage, 3 capacity, 5 average
             ' voltage, 6 battery temperature, 8 mA, 9 reading number, 10 time stamp, 11 power, 12
             ' device temperature. Values carry over from the previous row when a row is short.
-
             For x = 0 To arrSubString.Length - 1
                 If x = 0 Then
                     iMilliAmpere = arrSubString(x).ToString

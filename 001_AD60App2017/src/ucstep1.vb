@@ -171,7 +171,6 @@ Public Class ucStep1
             SerialPort1.BaudRate = BaudRate
             SerialPort1.ReadTimeout = PortTimeOut
             SerialPort1.WriteTimeout = PortTimeOut
-
             SerialPort1.Open()
 
             SerialPort1.Write("M@99900000~")
