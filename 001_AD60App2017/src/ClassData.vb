@@ -5,11 +5,11 @@
 ''' </summary>
 Public Class ClassData
     ''' <summary>
-    ''' _mstrLine, _lang and _ProgString are Private, so derived classes reach them only through
+    ''' _ID_GUID, _lang and _ProgString are Private, so derived classes reach them only through
     ''' their properties. All other fields are Protected and can be written directly, bypassing the
     ''' setters.
     ''' </summary>
-    Private _mstrLine As String
+    Private _ID_GUID As String
     Private _lang As String
     ''' <summary>
     ''' Fields without an initializer start at their type's default: 0 for numbers, False for
@@ -95,10 +95,10 @@ Public Class ClassData
     ''' </summary>
     Public Property ID_GUID() As String
         Get
-            Return Me._mstrLine
+            Return Me._ID_GUID
         End Get
         Set(ByVal value As String)
-            Me._mstrLine = value
+            Me._ID_GUID = value
         End Set
     End Property
     Public Property ID_Lang() As String

@@ -3,9 +3,7 @@ Public Class frmCompare
     Public f As frmMain
 
     Public Sub Add_Compare_Item(ByVal isRoot As Boolean, ByVal col As Color, ByVal sName As String, ByVal nennU As Double, ByVal nennAh As Double, ByVal nennWh As Double, ByVal istAh As Double, ByVal istWh As Double, ByVal messPrzAh As Short, ByVal messPrzWh As Short, ByVal Sekunden As Long, ByVal myID As String, ByVal myChartSerie As Short, ByVal avgC As Double, ByVal avgU As Double)
-        Dim lst As ListView = Me.ListView1
-
-        With lst
+        With Me.ListView1
             .BeginUpdate()
             Dim item As ListViewItem = .Items.Add(myID)
             ' Without this, per-cell colours are ignored and the series colour in the first cell

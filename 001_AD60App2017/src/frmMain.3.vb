@@ -117,7 +117,7 @@ Partial Public Class frmMain
 
         Open_ComPortDischarge("M@00100000~")
 
-        If clsDat.Mess_Art <> 0 Then
+        If clsDat.Mess_Art <> CTyp_Messart.Konstant_Entladung Then
             TempAr = New arrProgrammAblauf
             ' Mess_Art 1 and 2 (per cell) are step programs, and TempAr holds the step at
             ' ArrayStufe.
@@ -324,20 +324,20 @@ Partial Public Class frmMain
                 Dim zahl As Short = Trim(Command.Substring(2, 3))
                 Select Case zahl
                     Case 1
-                        Dim MilliVolt As Double
+                        Dim StartVolt As Double
 
                         DataTempString = Trim(Command.Substring(5, 7))
                         ' For example, "0012500" mV gives 12.5 V.
-                        MilliVolt = Int(DataTempString) / 1000
-                        SetText_StartU(MilliVolt)
-                        clsDat.Mess_StartU = MilliVolt
+                        StartVolt = Int(DataTempString) / 1000
+                        SetText_StartU(StartVolt)
+                        clsDat.Mess_StartU = StartVolt
 
                         Call SetText_DevicePower("")
                         Call SetText_DeviceTemp("")
                         Call SetText_AkkuTemp("")
 
                         ' At 0 V the port is closed and no discharge command is sent.
-                        If MilliVolt = 0 Then
+                        If StartVolt = 0 Then
                             SerialPort1.Close()
                             Call Set_TimerOnOff(False)
                             Call Set_ControlsOnOff(True)
@@ -411,11 +411,11 @@ Partial Public Class frmMain
                         Dim strTemp1 As String = Trim(Command.Substring(29, 7))
                         Dim strTemp2 As String = Trim(Command.Substring(45, 7))
                         Dim strTemp3 As String = Trim(Command.Substring(37, 7))
-                        Dim strTemp3_MyString = ""
+                        Dim strAkkuTemp = ""
                         If IsNumeric(strTemp3) Then
                             ' A raw battery temperature of 25 leaves the value blank. Any other
                             ' value is shown and logged minus 266.
-                            If Int(strTemp3) <> 25 Then strTemp3_MyString = Int(strTemp3) - 266
+                            If Int(strTemp3) <> 25 Then strAkkuTemp = Int(strTemp3) - 266
                         End If
                         '-----------------------------------
                         Dim newVolt As Double = MilliVolt / 1000
@@ -488,7 +488,7 @@ Partial Public Class frmMain
                             SetText_AkkuTemp("")
                         Else
 
-                            SetText_AkkuTemp(strTemp3_MyString)
+                            SetText_AkkuTemp(strAkkuTemp)
                         End If
 
                         Dim myWatt As Double = newVolt * (strMilliAmpere / 1000)
@@ -525,7 +525,7 @@ Partial Public Class frmMain
                         myTempStr.Append(";")
                         myTempStr.Append(FormatNumber(avgVolt, 3))
                         myTempStr.Append(";")
-                        myTempStr.Append(strTemp3_MyString)
+                        myTempStr.Append(strAkkuTemp)
                         myTempStr.Append(";")
                         myTempStr.Append(myRi)
                         myTempStr.Append(";")
@@ -572,7 +572,7 @@ Partial Public Class frmMain
 
                         Else
 
-                            If clsDat.Mess_Art = 0 Then
+                            If clsDat.Mess_Art = CTyp_Messart.Konstant_Entladung Then
                                 Dim Strom As String = Get_KonstantEntladeString()
                                 SerialPort1.Write(Strom)
 
@@ -617,7 +617,7 @@ Partial Public Class frmMain
                         '-------------wenn Zurücksetzen Programm anders starten!
                         '--------------------------------------------------------------------------------
 
-                        If clsDat.Mess_Art <> 0 Then
+                        If clsDat.Mess_Art <> CTyp_Messart.Konstant_Entladung Then
                             Dim StromString As String = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, True)
                             SerialPort1.Write(StromString)
                             ArrayStufe += 1

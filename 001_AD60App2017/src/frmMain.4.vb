@@ -257,7 +257,7 @@ Partial Public Class frmMain
 
                         ' Mess_Art 0 is a single constant-current discharge. Any other value runs
                         ' the step list in TempAr.
-                        If clsDat.Mess_Art = 0 Then
+                        If clsDat.Mess_Art = CTyp_Messart.Konstant_Entladung Then
                             Dim entladestring As String
                             entladestring = Get_KonstantEntladeString()
                             SerialPort1.Write(entladestring)
@@ -289,7 +289,7 @@ Partial Public Class frmMain
                     Case 940
 
 
-                        If clsDat.Mess_Art <> 0 Then
+                        If clsDat.Mess_Art <> CTyp_Messart.Konstant_Entladung Then
 
                             Dim Stufenstring As String
                             Stufenstring = Get_StufenString(TempAr.clsMilliAmpere, TempAr.clsAbschaltU, True)
@@ -446,14 +446,14 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub Check_Stufen()
 
-        If clsDat.Mess_Art <> 0 Then
+        If clsDat.Mess_Art <> CTyp_Messart.Konstant_Entladung Then
 
             ' --- prüfen, ob nächste Entladestufe oder Stopp --- gesamt sekunden
 
             If clsDat.Mess_Time = TempAr.clsGesamtSekunden Then ' -- Entlademodell Stufe zu Ende
                 StepElapsedTime = 0
 
-                If clsDat.Mess_Art = 1 Then
+                If clsDat.Mess_Art = CTyp_Messart.Programm_Entladung Then
                     ' ArrayStufe counts the steps already sent. Once it reaches the list count, no
                     ' steps remain.
                     If ArrayStufe >= clsDat.ArrListStufen.Count Then    ' wenn nur eine Stufe

@@ -439,7 +439,7 @@ Partial Public Class frmMain
     ''' too, for example "0;60;500;3000;60;1#1;120;500;3000;180;1#".
     ''' </summary>
     Public Function Get_StufenToString() As String
-        If clsDat.Mess_Art = 0 Then
+        If clsDat.Mess_Art = CTyp_Messart.Konstant_Entladung Then
             Return String.Empty
         Else
             Dim arrProgramm As New arrProgrammAblauf

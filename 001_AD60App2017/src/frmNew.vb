@@ -72,15 +72,15 @@ Public Class frmNew
         On Error Resume Next
 
         Dim lBatVoltage As Double
-        Dim lRiStrom As Integer
+        Dim lMaxStrom As Integer
         ' The highest current allowed by the watt limit uses the full-charge pack voltage. Voltage
         ' only falls during discharge, so this is the worst case. For example, 4 × 4.2 V = 16.8 V,
         ' and 100 W / 16.8 V = 5.95, which stores as 6 and is then capped at Dev_MaxCurrent. A
-        ' zero voltage makes the conversion fail, leaving lRiStrom at 0.
+        ' zero voltage makes the conversion fail, leaving lMaxStrom at 0.
         lBatVoltage = frmM.clsDat.Cell_Seriell * frmM.clsDat.Cell_ChargeU
-        lRiStrom = frmM.clsDat.Dev_MaxWatt / lBatVoltage
-        If lRiStrom > frmM.clsDat.Dev_MaxCurrent Then lRiStrom = frmM.clsDat.Dev_MaxCurrent
-        frmM.clsDat.Discharge_MaxCurrent = lRiStrom
+        lMaxStrom = frmM.clsDat.Dev_MaxWatt / lBatVoltage
+        If lMaxStrom > frmM.clsDat.Dev_MaxCurrent Then lMaxStrom = frmM.clsDat.Dev_MaxCurrent
+        frmM.clsDat.Discharge_MaxCurrent = lMaxStrom
 
         Me.Text = "Discharge Parameter"
 
@@ -95,7 +95,7 @@ Public Class frmNew
         End If
 
         ucS3.BringToFront()
-        ucS3.lblMaxA.Text = CStr(lRiStrom) & "A"
+        ucS3.lblMaxA.Text = CStr(lMaxStrom) & "A"
 
         ' Pack cut-off voltage, e.g. 4 cells × 2.75 V = 11.00. The value is kept in Tag alongside
         ' the text.
@@ -109,7 +109,6 @@ Public Class frmNew
         Dim dCap_2 As Double
         Dim dCap_1 As Double
         Dim dCap_05 As Double
-        Dim dCap_other As Double
 
         ' Nominal capacity is divided by 1000 to get C-rates. For example, 2600 gives 1.3 A, 2.6 A
         ' and 5.2 A for the 0.5C, 1C and 2C options.
@@ -122,10 +121,9 @@ Public Class frmNew
         dCap_2 = ((frmM.clsDat.Bat_NennC / 1000) * 2)
         ucS3.rdb_2C.Tag = dCap_2
 
-        ucS3.rdb_Max.Tag = lRiStrom
+        ucS3.rdb_Max.Tag = lMaxStrom
 
-        dCap_other = lRiStrom / 2
-        ucS3.rdb_Custom.Tag = FormatNumber(dCap_other, 2)
+        ucS3.rdb_Custom.Tag = FormatNumber(lMaxStrom / 2, 2)
         ucS3.rdb_Custom.Checked = True
 
         '----------------------------------------
@@ -133,35 +131,35 @@ Public Class frmNew
         '        ist wenn, set voreinstellung auf maxstrom zurück
         '----------------------------------------
 
-        If dCap_05 > lRiStrom Then
+        If dCap_05 > lMaxStrom Then
             ucS3.rdb_05C.Enabled = False
             ucS3.rdb_1C.Enabled = False
             ucS3.rdb_2C.Enabled = False
             ucS3.rdb_Max.Enabled = False
             ucS3.rdb_Custom.Enabled = True
-            ucS3.rdb_Custom.Tag = lRiStrom
+            ucS3.rdb_Custom.Tag = lMaxStrom
             ucS3.rdb_Custom.Checked = True
-            ucS3.txtAmpere.Text = CInt(lRiStrom)
-        ElseIf dCap_1 > lRiStrom Then
+            ucS3.txtAmpere.Text = lMaxStrom
+        ElseIf dCap_1 > lMaxStrom Then
             ucS3.rdb_05C.Enabled = True
             ucS3.rdb_1C.Enabled = False
             ucS3.rdb_2C.Enabled = False
             ucS3.rdb_Max.Enabled = False
             ucS3.rdb_Custom.Enabled = True
-            ucS3.rdb_Custom.Tag = lRiStrom
+            ucS3.rdb_Custom.Tag = lMaxStrom
             ucS3.rdb_Custom.Checked = True
-            ucS3.txtAmpere.Text = CInt(lRiStrom)
+            ucS3.txtAmpere.Text = lMaxStrom
 
-        ElseIf dCap_2 > lRiStrom Then
+        ElseIf dCap_2 > lMaxStrom Then
             ucS3.rdb_05C.Enabled = True
             ucS3.rdb_1C.Enabled = True
             ucS3.rdb_2C.Enabled = False
             ucS3.rdb_Max.Enabled = False
             ucS3.rdb_Custom.Enabled = True
 
-            ucS3.rdb_Custom.Tag = lRiStrom
+            ucS3.rdb_Custom.Tag = lMaxStrom
             ucS3.rdb_Custom.Checked = True
-            ucS3.txtAmpere.Text = CInt(lRiStrom)
+            ucS3.txtAmpere.Text = lMaxStrom
 
         Else
             ucS3.rdb_05C.Enabled = True

@@ -282,12 +282,12 @@ Public Class frmSaveAsFavorit
                 xucS3_C_Rate.InnerText = "custom"
             End If
 
-            Dim xucS3_ramp_Rate As XmlElement = MyXD.CreateElement("ucStep3_pre")
+            Dim xucS3_preCharge As XmlElement = MyXD.CreateElement("ucStep3_pre")
             ' The pre-charge checkbox is stored as "1" or "0".
             If frmN.ucS3.chkPre_Charge.Checked = True Then
-                xucS3_ramp_Rate.InnerText = 1
+                xucS3_preCharge.InnerText = 1
             Else
-                xucS3_ramp_Rate.InnerText = 0
+                xucS3_preCharge.InnerText = 0
             End If
             Dim xucS3_numRamp As XmlElement = MyXD.CreateElement("ucStep3_ramp")
             ' The Decimal is turned into text implicitly with the current culture, so a fractional
@@ -304,7 +304,7 @@ Public Class frmSaveAsFavorit
             ' separate file written by SaveGridAS_Favorit, which runs before this document is
             ' saved, so if the later save throws, that grid file is left behind. Any other
             ' Mess_Art value stores Prog_String inline instead.
-            If clsDat.Mess_Art = 1 Then
+            If clsDat.Mess_Art = CTyp_Messart.Programm_Entladung Then
                 ' The name depends only on ID_GUID, so two favourites with the same ID_GUID get
                 ' the same grid file name.
                 Dim filename As String = "fav_" & clsDat.ID_GUID & ".xml"
@@ -338,7 +338,7 @@ Public Class frmSaveAsFavorit
             nodeFav.AppendChild(xOpt_RefNr)
             nodeFav.AppendChild(xOpt_Tester)
             nodeFav.AppendChild(xucS3_C_Rate)
-            nodeFav.AppendChild(xucS3_ramp_Rate)
+            nodeFav.AppendChild(xucS3_preCharge)
             nodeFav.AppendChild(xucS3_numRamp)
             nodeFav.AppendChild(xucS3_messart)
             nodeFav.AppendChild(xucS3_ricurrent)
@@ -398,11 +398,11 @@ Public Class frmSaveAsFavorit
             Else
                 xucS3_C_Rate.InnerText = "custom"
             End If
-            Dim xucS3_ramp_Rate As XmlElement = MyXD.CreateElement("ucStep3_pre")
+            Dim xucS3_preCharge As XmlElement = MyXD.CreateElement("ucStep3_pre")
             If frmN.ucS3.chkPre_Charge.Checked = True Then
-                xucS3_ramp_Rate.InnerText = 1
+                xucS3_preCharge.InnerText = 1
             Else
-                xucS3_ramp_Rate.InnerText = 0
+                xucS3_preCharge.InnerText = 0
             End If
             Dim xucS3_numRamp As XmlElement = MyXD.CreateElement("ucStep3_ramp")
             xucS3_numRamp.InnerText = frmN.ucS3.numRampe.Value
@@ -415,7 +415,7 @@ Public Class frmSaveAsFavorit
 
             ' Same split as in the new-file branch: mode 1 points to a grid file, other modes keep
             ' Prog_String.
-            If clsDat.Mess_Art = 1 Then
+            If clsDat.Mess_Art = CTyp_Messart.Programm_Entladung Then
                 Dim filename As String = "fav_" & clsDat.ID_GUID & ".xml"
                 'speichern unter 
                 frmN.ucS3.SaveGridAS_Favorit(filename)
@@ -449,7 +449,7 @@ Public Class frmSaveAsFavorit
             nodeFav.AppendChild(xOpt_RefNr)
             nodeFav.AppendChild(xOpt_Tester)
             nodeFav.AppendChild(xucS3_C_Rate)
-            nodeFav.AppendChild(xucS3_ramp_Rate)
+            nodeFav.AppendChild(xucS3_preCharge)
             nodeFav.AppendChild(xucS3_numRamp)
             nodeFav.AppendChild(xucS3_messart)
             nodeFav.AppendChild(xucS3_ricurrent)

@@ -50,8 +50,7 @@ Public Class frmSetup
                 rdbLogo.Checked = True
 
             Case 2 'Adresse
-                Dim adress As String = GetSetting(Application.ProductName, "LOGO", "Adress", "Sample Company" & vbNewLine & "Example Street 1" & vbNewLine & "00000 Sampletown")
-                txtAdress.Text = adress 'default text
+                txtAdress.Text = GetSetting(Application.ProductName, "LOGO", "Adress", "Sample Company" & vbNewLine & "Example Street 1" & vbNewLine & "00000 Sampletown") 'default text
                 panelAdress.Visible = True
                 panelLogo.Visible = False
                 rdbAdress.Checked = True
@@ -130,8 +129,7 @@ Public Class frmSetup
 
         ElseIf rdbAdress.Checked Then
             SaveSetting(Application.ProductName, "LOGO", "RadioStatus", 2)
-            Dim adress As String = GetSetting(Application.ProductName, "LOGO", "Adress", "Sample Company" & vbNewLine & "Example Street 1" & vbNewLine & "00000 Sampletown")
-            txtAdress.Text = adress 'default text
+            txtAdress.Text = GetSetting(Application.ProductName, "LOGO", "Adress", "Sample Company" & vbNewLine & "Example Street 1" & vbNewLine & "00000 Sampletown") 'default text
             panelAdress.Visible = True
             panelLogo.Visible = False
 

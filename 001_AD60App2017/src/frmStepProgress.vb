@@ -79,8 +79,7 @@ Public Class frmStepProgress
 
             Dim i As Int16 = 0
             For i = 0 To frmM.clsDat.ArrListStufen.Count - 1
-                Dim Zeile As New arrProgrammAblauf
-                Zeile = frmM.clsDat.ArrListStufen.Item(i)
+                Dim Zeile As arrProgrammAblauf = frmM.clsDat.ArrListStufen.Item(i)
                 ' Hidden column 0 keeps the list index, step counts from 1, and remain starts at
                 ' the full duration; the third entry gives 2, 3, and sec equal to remain.
                 dt.Rows.Add(i, i + 1, Zeile.clsSekunden, Zeile.clsSekunden, Zeile.clsMilliAmpere, Zeile.clsAbschaltU, 0, Zeile.clsArt)

@@ -17,7 +17,7 @@ Public Class ucStep2
     ''' <summary>
     ''' This holds the Fav nodes from the last Load_Fav_Ver4.
     ''' </summary>
-    Dim xmlnode As XmlNodeList
+    Dim favNodes As XmlNodeList
 
 #Region "Ladeformular"
     
@@ -165,7 +165,7 @@ Public Class ucStep2
                     lvItem.SubItems.Add(Get_ChemSysName(chem))
                     lvItem.SubItems.Add(FormatNumber(Discharge_A, 1) & "A")
                     lvItem.SubItems.Add(FormatNumber(DCutOfu, 1) & "V")
-                    lvItem.SubItems.Add(CStr(CInt(chem)))
+                    lvItem.SubItems.Add(CStr(chem))
                     lvItem.Tag = GUID
                 Loop
 
@@ -200,7 +200,7 @@ Public Class ucStep2
     ''' <summary>
     ''' Clearing the voltage list keeps no voltages from a previous chemistry.
     ''' </summary>
-    Private Sub Disable1()
+    Private Sub Disable_Eingaben()
         On Error Resume Next
         Me.cboVoltage.Items.Clear()
         Me.cboVoltage.Enabled = False
@@ -218,7 +218,7 @@ Public Class ucStep2
     Private Sub cboAkkusystem_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAkkusystem.SelectedIndexChanged
         On Error Resume Next
         If Me.cboAkkusystem.SelectedIndex = 0 Then
-            Disable1()
+            Disable_Eingaben()
         Else
             Me.cboVoltage.Enabled = True
             Load_Spannungen()
@@ -338,9 +338,9 @@ Public Class ucStep2
         On Error Resume Next
         If Me.rdb_mAh.Checked = True Then
             If IsNumeric(Me.txtNennC.Text) Then
-                Dim ah As Integer = CInt(Me.txtNennC.Text)
+                Dim mAh As Integer = CInt(Me.txtNennC.Text)
                 ' Next is allowed only above 100 mAh when entering mAh.
-                If ah > 100 Then
+                If mAh > 100 Then
                     Me.btnNext.Enabled = True
                 Else
                     Me.btnNext.Enabled = False
@@ -348,9 +348,9 @@ Public Class ucStep2
                 ' Focus() moves focus to the box and returns whether that worked. Wh is recomputed
                 ' only when it returns True.
                 If Me.txtNennC.Focus Then
-                    Dim a As Double = CDbl(ah / 1000)
+                    Dim Ah As Double = mAh / 1000
                     ' Wh = pack voltage * Ah. For example, 7.2 V * 2.5 Ah = 18.00.
-                    Me.txtNennWh.Text = (FormatNumber(CDbl(Me.cboVoltage.Text) * a, 2))
+                    Me.txtNennWh.Text = (FormatNumber(CDbl(Me.cboVoltage.Text) * Ah, 2))
                 End If
             Else
                 Me.btnNext.Enabled = False
@@ -420,7 +420,7 @@ Public Class ucStep2
                     Me.fN.frmM.clsDat.Discharge_CutOfU = CutOfU
 
                     With fN.frmM.clsDat
-                        .Mess_Art = 0 ' ENTLADEN 
+                        .Mess_Art = CTyp_Messart.Konstant_Entladung
                         .Opt_AkkuName = nodeList.Item(i).ChildNodes.Item(2).InnerText.Trim
                         .Opt_ArtNr = nodeList.Item(i).ChildNodes.Item(3).InnerText.Trim
                         .Opt_Hersteller = nodeList.Item(i).ChildNodes.Item(4).InnerText.Trim
@@ -613,23 +613,23 @@ Public Class ucStep2
             Dim fs As New FileStream(strPath, FileMode.Open, FileAccess.Read)
 
             xdoc.Load(fs)
-            Me.xmlnode = xdoc.GetElementsByTagName("Fav")
+            Me.favNodes = xdoc.GetElementsByTagName("Fav")
             With Me.ListView1
                 .Items.Clear()
-                For i As Integer = 0 To Me.xmlnode.Count - 1
-                    Dim Volt As String = xmlnode(i).Attributes.Item(0).Value
+                For i As Integer = 0 To Me.favNodes.Count - 1
+                    Dim Volt As String = favNodes(i).Attributes.Item(0).Value
                     ' The visible name is child 1; the GUID from child 0 goes into the Tag, where
                     ' selection and deletion look for it.
-                    Dim lvItem As ListViewItem = .Items.Add(xmlnode(i).ChildNodes.Item(1).InnerText.Trim)
+                    Dim lvItem As ListViewItem = .Items.Add(favNodes(i).ChildNodes.Item(1).InnerText.Trim)
                     lvItem.UseItemStyleForSubItems = False
                     lvItem.SubItems(0).BackColor = Color.WhiteSmoke
-                    lvItem.SubItems.Add(FormatNumber(xmlnode(i).Attributes.Item(0).Value, 1) & "V")
-                    lvItem.SubItems.Add(FormatNumber(CDbl(xmlnode(i).Attributes.Item(1).Value) / 1000, 1) & "Ah")
-                    lvItem.SubItems.Add(Get_ChemSysName(CShort(xmlnode(i).Attributes.Item(2).Value)))
-                    lvItem.SubItems.Add(FormatNumber(xmlnode(i).Attributes.Item(3).Value, 1) & "A")
-                    lvItem.SubItems.Add(FormatNumber(xmlnode(i).Attributes.Item(4).Value, 1) & "V")
+                    lvItem.SubItems.Add(FormatNumber(favNodes(i).Attributes.Item(0).Value, 1) & "V")
+                    lvItem.SubItems.Add(FormatNumber(CDbl(favNodes(i).Attributes.Item(1).Value) / 1000, 1) & "Ah")
+                    lvItem.SubItems.Add(Get_ChemSysName(CShort(favNodes(i).Attributes.Item(2).Value)))
+                    lvItem.SubItems.Add(FormatNumber(favNodes(i).Attributes.Item(3).Value, 1) & "A")
+                    lvItem.SubItems.Add(FormatNumber(favNodes(i).Attributes.Item(4).Value, 1) & "V")
                     lvItem.SubItems.Add(CStr(0))
-                    lvItem.Tag = xmlnode(i).ChildNodes.Item(0).InnerText.Trim
+                    lvItem.Tag = favNodes(i).ChildNodes.Item(0).InnerText.Trim
                 Next
             End With
 

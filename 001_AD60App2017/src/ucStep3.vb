@@ -353,15 +353,15 @@ Public Class ucStep3
 
         Dim i As Short = 0
         For i = 0 To DataGridView1.RowCount - 2
-            Dim tmp As String = "" & DataGridView1.Rows(i).Cells(0).Value
+            Dim strStufe As String = "" & DataGridView1.Rows(i).Cells(0).Value
 
-            If IsNumeric(tmp) Then
-                Dim tmp1 As String = "" & DataGridView1.Rows(i).Cells(1).Value
-                Dim tmp2 As String = "" & DataGridView1.Rows(i).Cells(2).Value
-                Dim tmp3 As String = "" & DataGridView1.Rows(i).Cells(4).Value
-                If Not IsNumeric(tmp1) Then isDataGridViewComplete = False
-                If Not IsNumeric(tmp2) Then isDataGridViewComplete = False
-                If Not IsNumeric(tmp3) Then isDataGridViewComplete = False
+            If IsNumeric(strStufe) Then
+                Dim strSekunden As String = "" & DataGridView1.Rows(i).Cells(1).Value
+                Dim strMA As String = "" & DataGridView1.Rows(i).Cells(2).Value
+                Dim strCutOff As String = "" & DataGridView1.Rows(i).Cells(4).Value
+                If Not IsNumeric(strSekunden) Then isDataGridViewComplete = False
+                If Not IsNumeric(strMA) Then isDataGridViewComplete = False
+                If Not IsNumeric(strCutOff) Then isDataGridViewComplete = False
             End If
         Next
     End Function
@@ -379,14 +379,14 @@ Public Class ucStep3
         Dim i As Short = 0
 
         For i = 0 To DataGridView1.RowCount - 2
-            Dim tmp1 As String = "" & DataGridView1.Rows(i).Cells(1).Value
-            Sekundenges = Sekundenges + tmp1
-            Dim tmp2 As String = "" & DataGridView1.Rows(i).Cells(2).Value
-            Dim tmp4 As String = "" & DataGridView1.Rows(i).Cells(4).Value
-            Dim Programmablauf As New arrProgrammAblauf(tmp1, tmp4, tmp2, Sekundenges, CTyp_StufeEntlLadung.Entladen)
+            Dim strSekunden As String = "" & DataGridView1.Rows(i).Cells(1).Value
+            Sekundenges = Sekundenges + strSekunden
+            Dim strMA As String = "" & DataGridView1.Rows(i).Cells(2).Value
+            Dim strCutOff As String = "" & DataGridView1.Rows(i).Cells(4).Value
+            Dim Programmablauf As New arrProgrammAblauf(strSekunden, strCutOff, strMA, Sekundenges, CTyp_StufeEntlLadung.Entladen)
             lst.Add(Programmablauf)
             If i = 0 Then
-                fN.frmM.clsDat.Discharge_CutOfU = tmp4
+                fN.frmM.clsDat.Discharge_CutOfU = strCutOff
             End If
         Next
         fN.frmM.clsDat.ArrListStufen = lst
@@ -405,18 +405,18 @@ Public Class ucStep3
 
         Dim i As Short = 0
         For i = 0 To DataGridView1.RowCount - 1
-            Dim tmp1 As String = "" & DataGridView1.Rows(i).Cells(1).Value
-            Dim tmp2 As String = "" & DataGridView1.Rows(i).Cells(2).Value
-            Dim tmp3 As String = "" & DataGridView1.Rows(i).Cells(3).Value
-            Dim tmp4 As String = "" & DataGridView1.Rows(i).Cells(4).Value
+            Dim strSekunden As String = "" & DataGridView1.Rows(i).Cells(1).Value
+            Dim strMA As String = "" & DataGridView1.Rows(i).Cells(2).Value
+            Dim strMAh As String = "" & DataGridView1.Rows(i).Cells(3).Value
+            Dim strCutOff As String = "" & DataGridView1.Rows(i).Cells(4).Value
 
-            If IsNumeric(tmp1) And IsNumeric(tmp2) Then
-                GesamtSekunden = GesamtSekunden + Int(tmp1)
-                GesamtmAh = GesamtmAh + Int(tmp3)
-                DrawLine(tmp1, tmp2)
+            If IsNumeric(strSekunden) And IsNumeric(strMA) Then
+                GesamtSekunden = GesamtSekunden + Int(strSekunden)
+                GesamtmAh = GesamtmAh + Int(strMAh)
+                Addiere_MessGesKap(strSekunden, strMA)
             End If
-            If IsNumeric(tmp4) Then
-                If CDbl(tmp4) < CutOffU Then CutOffU = CDbl(tmp4)
+            If IsNumeric(strCutOff) Then
+                If CDbl(strCutOff) < CutOffU Then CutOffU = CDbl(strCutOff)
 
             End If
         Next
@@ -431,7 +431,7 @@ Public Class ucStep3
     End Sub
     Private messGesKap As Integer = 0
 
-    Private Sub DrawLine(ByVal sekunden As Integer, ByVal mA As Integer)
+    Private Sub Addiere_MessGesKap(ByVal sekunden As Integer, ByVal mA As Integer)
         Try
             For i As Integer = 1 To sekunden
                 messGesKap = messGesKap + mA / 3600
@@ -486,7 +486,7 @@ Public Class ucStep3
             ' mAh = mA / 3600 × seconds, truncated: 500 mA for 7200 s gives 1000.
             DataGridView1.Rows(zeile).Cells(3).Value = Int(mA_Alt / 3600 * SekundenAlt)
 
-            Call DrawLine(SekundenAlt, mA_Alt)
+            Call Addiere_MessGesKap(SekundenAlt, mA_Alt)
 
             Berechne_GesamtWerte()
         End If
@@ -584,9 +584,7 @@ Public Class ucStep3
 
     End Sub
     Public Sub SaveGridAS_Favorit(ByVal pfad As String)
-        Dim wp As String = pfad
-
-        ds2.WriteXml(wp)
+        ds2.WriteXml(pfad)
 
     End Sub
 
@@ -626,18 +624,18 @@ Public Class ucStep3
         For Each row As DataGridViewRow In DataGridView1.Rows
             If Not row.IsNewRow And i = DataGridView1.CurrentCellAddress.Y Then
 
-                Dim tmp1 As String = "" & DataGridView1.Rows(i).Cells(1).Value
-                Dim tmp2 As String = "" & DataGridView1.Rows(i).Cells(2).Value
-                Dim tmp3 As String = "" & DataGridView1.Rows(i).Cells(3).Value
-                Dim tmp4 As String = "" & DataGridView1.Rows(i).Cells(4).Value
+                Dim strSekunden As String = "" & DataGridView1.Rows(i).Cells(1).Value
+                Dim strMA As String = "" & DataGridView1.Rows(i).Cells(2).Value
+                Dim strMAh As String = "" & DataGridView1.Rows(i).Cells(3).Value
+                Dim strCutOff As String = "" & DataGridView1.Rows(i).Cells(4).Value
 
                 Dim dr As DataRow = gTable.NewRow
 
                 dr("Stufe") = gTable.Rows.Count + 1
-                dr("Sekunden") = tmp1
-                dr("Strom (mA)") = tmp2
-                dr("mAh") = tmp3
-                dr("CutOff V") = tmp4
+                dr("Sekunden") = strSekunden
+                dr("Strom (mA)") = strMA
+                dr("mAh") = strMAh
+                dr("CutOff V") = strCutOff
 
                 gTable.Rows.Add(dr)
 
@@ -826,13 +824,13 @@ Public Class ucStep3
                         chkPre_Charge.Checked = False
                     End If
                     ' Laden Rampe
-                    Dim dbl_Rampe As String = nodeList(Zeile).ChildNodes.Item(12).InnerText.Trim
+                    Dim str_Rampe As String = nodeList(Zeile).ChildNodes.Item(12).InnerText.Trim
                     ' Pre-charge is set before the ramp, so a ramp above 0 then unchecks
                     ' chkPre_Charge through numRampe_ValueChanged. numRampe accepts 0 to 12, and a
                     ' value outside that range throws here, since this method has no error
                     ' handler.
-                    If IsNumeric(dbl_Rampe) Then
-                        numRampe.Value = dbl_Rampe
+                    If IsNumeric(str_Rampe) Then
+                        numRampe.Value = str_Rampe
                     Else
                         numRampe.Value = 0
                     End If

@@ -17,14 +17,14 @@ Public Class ucStep3b
         ' The history is saved before the required-field check, so entries are stored even when
         ' that check stops the step.
         If chkRemember.Checked = True Then
-            Read_ComboBox_from_String_and_Save(txtAkku)
-            Read_ComboBox_from_String_and_Save(txtAkkuNo)
-            Read_ComboBox_from_String_and_Save(txtHersteller)
-            Read_ComboBox_from_String_and_Save(txtInfo)
-            Read_ComboBox_from_String_and_Save(txtKunde)
-            Read_ComboBox_from_String_and_Save(txtProjekt)
-            Read_ComboBox_from_String_and_Save(txtReferenz)
-            Read_ComboBox_from_String_and_Save(txtTester)
+            Save_ComboBox(txtAkku)
+            Save_ComboBox(txtAkkuNo)
+            Save_ComboBox(txtHersteller)
+            Save_ComboBox(txtInfo)
+            Save_ComboBox(txtKunde)
+            Save_ComboBox(txtProjekt)
+            Save_ComboBox(txtReferenz)
+            Save_ComboBox(txtTester)
         End If
 
         ' The setting defaults to False. Only when it is set are these four fields required,
@@ -88,14 +88,14 @@ Public Class ucStep3b
     ''' ComboBox loses its history. Example: items "A","B" with text "C" give "A;B;C". With text "B"
     ''' the result is "A;B;".
     ''' </summary>
-    Private Sub Read_ComboBox_from_String_and_Save(cbo As ComboBox)
+    Private Sub Save_ComboBox(cbo As ComboBox)
         Dim alist As New List(Of String)
         Dim strsave As New System.Text.StringBuilder
 
         For i As Int16 = 0 To cbo.Items.Count - 1
             Dim cboItm As String = CStr(cbo.Items(i))
             If cboItm <> "" Then
-                alist.Add(CStr(cbo.Items(i)))
+                alist.Add(cboItm)
                 strsave.Append(cboItm + ";")
             End If
         Next
@@ -108,7 +108,7 @@ Public Class ucStep3b
         End If
 
         'hier abspeichern:
-        SaveSetting(Application.ProductName, "CBO", cbo.Name.ToString, strsave.ToString)
+        SaveSetting(Application.ProductName, "CBO", cbo.Name, strsave.ToString)
     End Sub
 
     ''' <summary>
@@ -116,15 +116,15 @@ Public Class ucStep3b
     ''' skipped, and a saved value containing ";" comes back as separate entries.
     ''' </summary>
     Private Sub Load_ComboBox(cbo As ComboBox)
-        Dim getstring As String = GetSetting(Application.ProductName, "CBO", cbo.Name.ToString, "")
+        Dim getstring As String = GetSetting(Application.ProductName, "CBO", cbo.Name, "")
 
         If getstring <> "" Then
-            Dim strArr() As String = getstring.Split(CChar(";"))
+            Dim strArr() As String = getstring.Split(";"c)
             Dim i As Long = 0
 
             For i = 0 To strArr.Length - 1
 
-                Dim cboVal As String = strArr(CInt(i)).ToString
+                Dim cboVal As String = strArr(CInt(i))
                 If cboVal <> "" Then
                     cbo.Items.Add(cboVal)
                 End If

@@ -168,7 +168,7 @@ Public Class ucStep4
                 fN.frmM.clsDat.Mess_RiCurrent = con
             Else
                 lblRiCurrent.Text = tmp & " mA"
-                Dim con As Object = tmp
+                Dim con As String = tmp
                 con = con.PadLeft(5, "0")
                 fN.frmM.clsDat.Mess_RiCurrent = con
             End If

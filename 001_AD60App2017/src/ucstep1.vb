@@ -6,7 +6,7 @@ Public Class ucStep1
 
 #Region "update Text CrossThread"
     Delegate Sub SetTextCallback(ByVal [text] As String)
-    Delegate Sub SetIntCallback(ByVal [text] As Integer)
+    Delegate Sub SetIntCallback(ByVal [value] As Integer)
     Delegate Sub SetBooleanCallback(ByVal [bol] As Boolean)
 #End Region
 
